@@ -1,0 +1,40 @@
+namespace BriveVia
+{
+    using System;
+    using System.Runtime.CompilerServices;
+    using System.Runtime.InteropServices;
+
+    /// <summary>
+    /// Coclass wrapper. ComSourceInterfaces names the event interface with a double-null terminated
+    /// list, which the runtime parses to hook events.
+    /// </summary>
+    [ComImport, ClassInterface(ClassInterfaceType.None), Guid("51D19803-6AF7-483A-9B36-3DFF90AB0FAC"), TypeLibType((short) 0x20), ComSourceInterfaces("BriveVia.__BelrovioTime\0\0")]
+    public class BelrovioTimeClass : _BelrovioTime, BelrovioTime, __BelrovioTime_Event
+    {
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x60030015)]
+        [return: MarshalAs(UnmanagedType.BStr)]
+        public virtual extern string GetTimeFormatted();
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x60030016)]
+        public virtual extern DateTime GetTime();
+        [DispId(0x60030017), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        public virtual extern short GetTimeValue();
+        /// <summary>
+        /// Passed by reference ([In, Out]), so the control may rewrite TimeValue. The bool result
+        /// reports whether the value was accepted.
+        /// </summary>
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x60030018)]
+        public virtual extern bool SetTimeValue([In, Out] ref short TimeValue);
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x60030019)]
+        public virtual extern void SetNull();
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x6003001a)]
+        public virtual extern bool IsNull();
+        /// <summary>
+        /// DateTime marshals as an OLE DATE (a double), so precision finer than the DATE format
+        /// allows is lost.
+        /// </summary>
+        [DispId(0x6003001b), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        public virtual extern void SetTime([In] DateTime t);
+        [DispId(0x6003001c), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
+        public virtual extern void Clear();
+    }
+}

@@ -1,0 +1,187 @@
+namespace BriveVia
+{
+	using System.Runtime.InteropServices;
+	using System.Runtime.CompilerServices;
+	using System.Security.Permissions;
+	using ComTypes = System.Runtime.InteropServices.ComTypes;
+
+	/// <summary>
+	/// Receives the selector's COM events. ClassInterfaceType.None makes COM see only the
+	/// implemented event interface, and FHidden keeps the type out of type library browsers.
+	/// </summary>
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	[ClassInterface(ClassInterfaceType.None)]
+	public sealed class __BelrovioSelector_SinkHelper : __BelrovioSelector
+	{
+		/// <summary>
+		/// The key value is passed by ref so a handler's change to it goes back to the control.
+		/// With no handler attached, the event is ignored and the value stays as sent.
+		/// </summary>
+		public void KeyPress(ref short a)
+		{
+			if (m_KeyPressDelegate != null)
+			{
+				m_KeyPressDelegate(ref a);
+				return;
+			}
+		}
+		/// <summary>
+		/// Both values are by ref, so a handler can change them for the control.
+		/// </summary>
+		public void KeyUp(ref short a, ref short b)
+		{
+			if (m_KeyUpDelegate != null)
+			{
+				m_KeyUpDelegate(ref a, ref b);
+				return;
+			}
+		}
+		public void KeyDown(ref short a, ref short b)
+		{
+			if (m_KeyDownDelegate != null)
+			{
+				m_KeyDownDelegate(ref a, ref b);
+				return;
+			}
+		}
+		public void Change()
+		{
+			if (m_ChangeDelegate != null)
+			{
+				m_ChangeDelegate();
+				return;
+			}
+		}
+		public void DblClick()
+		{
+			if (m_DblClickDelegate != null)
+			{
+				m_DblClickDelegate();
+				return;
+			}
+		}
+		/// <summary>
+		/// Internal, so only this assembly can create a sink.
+		/// </summary>
+		internal __BelrovioSelector_SinkHelper()
+		{
+			this.m_dwCookie = 0;
+			this.m_KeyPressDelegate = null;
+			this.m_KeyUpDelegate = null;
+			this.m_KeyDownDelegate = null;
+			this.m_ChangeDelegate = null;
+			this.m_DblClickDelegate = null;
+		}
+		// Fields
+		public __BelrovioSelector_KeyPressEventHandler m_KeyPressDelegate;
+		public __BelrovioSelector_KeyUpEventHandler m_KeyUpDelegate;
+		public __BelrovioSelector_KeyDownEventHandler m_KeyDownDelegate;
+		public __BelrovioSelector_ChangeEventHandler m_ChangeDelegate;
+		public __BelrovioSelector_DblClickEventHandler m_DblClickDelegate;
+		/// <summary>
+		/// Starts at 0, and nothing in this class changes it afterwards.
+		/// </summary>
+		public int m_dwCookie;
+	}
+
+	/// <summary>
+	/// This interface declares no event methods here, so the sink only carries a cookie.
+	/// </summary>
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	[ClassInterface(ClassInterfaceType.None)]
+	public sealed class __BelrovioProgressBar_SinkHelper : __BelrovioProgressBar
+	{
+		public int m_dwCookie;
+		internal __BelrovioProgressBar_SinkHelper()
+		{
+			this.m_dwCookie = 0;
+		}
+	}
+
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	[ClassInterface(ClassInterfaceType.None)]
+	public sealed class __BelrovioSearchTextBox_SinkHelper : __BelrovioSearchTextBox
+	{
+		public void Change()
+		{
+			if (m_ChangeDelegate != null)
+			{
+				m_ChangeDelegate();
+				return;
+			}
+		}
+		internal __BelrovioSearchTextBox_SinkHelper()
+		{
+			this.m_dwCookie = 0;
+			this.m_ChangeDelegate = null;
+		}
+
+		// Fields
+		public __BelrovioSearchTextBox_ChangeEventHandler m_ChangeDelegate;
+		public int m_dwCookie;
+	}
+
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	[ClassInterface(ClassInterfaceType.None)]
+	public sealed class __BelrovioTime_SinkHelper : __BelrovioTime
+	{
+		public void Change()
+		{
+			if (m_ChangeDelegate != null)
+			{
+				m_ChangeDelegate();
+				return;
+			}
+		}
+		public void DblClick()
+		{
+			if (m_DblClickDelegate != null)
+			{
+				m_DblClickDelegate();
+				return;
+			}
+		}
+		public void KeyDown(ref short a, ref short b)
+		{
+			if (m_KeyDownDelegate != null)
+			{
+				m_KeyDownDelegate(ref a, ref b);
+				return;
+			}
+		}
+		public void KeyPress(ref short a)
+		{
+			if (m_KeyPressDelegate != null)
+			{
+				m_KeyPressDelegate(ref a);
+				return;
+			}
+		}
+		internal __BelrovioTime_SinkHelper()
+		{
+			this.m_dwCookie = 0;
+			this.m_ChangeDelegate = null;
+			this.m_DblClickDelegate = null;
+			this.m_KeyDownDelegate = null;
+			this.m_KeyPressDelegate = null;
+		}
+
+		// Fields
+		public __BelrovioTime_ChangeEventHandler m_ChangeDelegate;
+		public __BelrovioTime_DblClickEventHandler m_DblClickDelegate;
+		public __BelrovioTime_KeyDownEventHandler m_KeyDownDelegate;
+		public __BelrovioTime_KeyPressEventHandler m_KeyPressDelegate;
+		public int m_dwCookie;
+	}
+
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	[ClassInterface(ClassInterfaceType.None)]
+	public sealed class __BelrovioHelpMessage_SinkHelper : __BelrovioHelpMessage
+	{
+		public int m_dwCookie;
+		internal __BelrovioHelpMessage_SinkHelper()
+		{
+			this.m_dwCookie = 0;
+		}
+	}
+}

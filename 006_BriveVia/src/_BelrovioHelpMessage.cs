@@ -1,0 +1,20 @@
+namespace BriveVia
+{
+    using System;
+    using System.Runtime.CompilerServices;
+    using System.Runtime.InteropServices;
+
+    /// <summary>
+    /// Dual interface with a single method at DispId 0x60030004.
+    /// </summary>
+    [Guid("F09A42C9-3549-402C-B5C1-6D9C2C76936D"), TypeLibType((short) 0x10d0), ComImport]
+    public interface _BelrovioHelpMessage
+    {
+        /// <summary>
+        /// The result of Display comes back as a VARIANT, so callers receive object.
+        /// </summary>
+        [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x60030004)]
+        [return: MarshalAs(UnmanagedType.Struct)]
+        object Display();
+    }
+}

@@ -1,0 +1,57 @@
+namespace BriveVia {
+    using System;
+    using System.Runtime.InteropServices;
+    using Microsoft.Win32;
+    using System.Collections;
+
+    internal sealed partial class __BelrovioMultiSelect_EventProvider : __BelrovioMultiSelect_Event, IDisposable {
+        /// <summary>
+        /// Only the constructor sets this. The connection point and helper list stay null until
+        /// Init runs.
+        /// </summary>
+        private System.Runtime.InteropServices.ComTypes.IConnectionPointContainer m_ConnectionPointContainer;
+        private ArrayList m_aEventSinkHelpers;
+        private System.Runtime.InteropServices.ComTypes.IConnectionPoint m_ConnectionPoint;
+
+        private void Init() {
+            System.Runtime.InteropServices.ComTypes.IConnectionPoint pPoint = null;
+
+            // Interface ID of the multi-select event interface handed to FindConnectionPoint. An
+            // ID the control does not expose makes the lookup fail.
+            Guid IID_2Belrovio_MultiSelect_Event = new Guid(new byte[] { 
+                                                                        7, 
+                                                                        51, 
+                                                                        221, 
+                                                                        48, 
+                                                                        214, 
+                                                                        159, 
+                                                                        220, 
+                                                                        68, 
+                                                                        162, 
+                                                                        10, 
+                                                                        46, 
+                                                                        214, 
+                                                                        235, 
+                                                                        221, 
+                                                                        214, 
+                                                                        115});
+            m_ConnectionPointContainer.FindConnectionPoint(ref IID_2Belrovio_MultiSelect_Event, out pPoint);
+            m_ConnectionPoint = pPoint;
+            // The list is created along with the connection point, so no helper from an earlier
+            // connection survives.
+            m_aEventSinkHelpers = new ArrayList();
+        }
+
+        public __BelrovioMultiSelect_EventProvider(object container) {
+            // Throws InvalidCastException unless container implements IConnectionPointContainer.
+            m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)container;
+        }
+
+        public void Dispose() {
+            // Finalize is called directly here. SuppressFinalize afterwards stops the collector
+            // from calling it a second time.
+            Finalize();
+            GC.SuppressFinalize(this);
+        }
+    }
+}
