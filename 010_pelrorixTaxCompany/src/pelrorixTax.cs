@@ -53,6 +53,43 @@ namespace pelrorixTaxCompany
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(0x60030006)]
         bool ViewDetail([In, Out] ref int inID, [In, Out] ref int inSeq);
+
+        [DispId(0x68030002)]
+        int UserID
+        {
+            [DispId(0x68030002)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+            [DispId(0x68030002)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [param: In]
+            set;
+        }
+
+        [DispId(0x68030001)]
+        int PositionId
+        {
+            [DispId(0x68030001)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+            [DispId(0x68030001)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [param: In]
+            set;
+        }
+
+        [DispId(0x68030000)]
+        string OLEConnectionString
+        {
+            [DispId(0x68030000)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [return: MarshalAs(UnmanagedType.BStr)]
+            get;
+            [DispId(0x68030000)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [param: In, MarshalAs(UnmanagedType.BStr)]
+            set;
+        }
     }
 
     [ComImport]
@@ -73,6 +110,43 @@ namespace pelrorixTaxCompany
         [DispId(0x60030006)]
         [MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern bool ViewDetail([In, Out] ref int inID, [In, Out] ref int inSeq);
+
+        [DispId(0x68030002)]
+        public virtual extern int UserID
+        {
+            [DispId(0x68030002)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+            [DispId(0x68030002)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [param: In]
+            set;
+        }
+
+        [DispId(0x68030001)]
+        public virtual extern int PositionId
+        {
+            [DispId(0x68030001)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            get;
+            [DispId(0x68030001)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [param: In]
+            set;
+        }
+
+        [DispId(0x68030000)]
+        public virtual extern string OLEConnectionString
+        {
+            [DispId(0x68030000)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [return: MarshalAs(UnmanagedType.BStr)]
+            get;
+            [DispId(0x68030000)]
+            [MethodImpl(MethodImplOptions.InternalCall)]
+            [param: In, MarshalAs(UnmanagedType.BStr)]
+            set;
+        }
     }
 
     [TypeLibType(TypeLibTypeFlags.FHidden)]
