@@ -14,6 +14,41 @@ namespace BriveVia
     [ComSourceInterfaces("BriveVia.__BelrovioEntityPicker\0\0")]
     public class BelrovioEntityPickerClass : _BelrovioEntityPicker, BelrovioEntityPicker, __BelrovioEntityPicker_Event
     {
+        [DispId(1745027074)]
+        public virtual extern int FormID
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+            [DispId(1745027074)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+            [DispId(1745027074)]
+            [param: In]
+            set;
+        }
+        [DispId(1745027073)]
+        public virtual extern int FormTypeID
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+            [DispId(1745027073)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+            [DispId(1745027073)]
+            [param: In]
+            set;
+        }
+        [DispId(1745027072)]
+        public virtual extern string OLEConnectionString
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+            [DispId(1745027072)]
+            [return: MarshalAs(UnmanagedType.BStr)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+            [DispId(1745027072)]
+            [param: In]
+            [param: MarshalAs(UnmanagedType.BStr)]
+            set;
+        }
         [return: MarshalAs(UnmanagedType.Struct)]
         [DispId(1610809371)]
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]

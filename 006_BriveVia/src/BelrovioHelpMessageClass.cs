@@ -14,6 +14,41 @@ namespace BriveVia
     [ClassInterface(ClassInterfaceType.None)]
     public class BelrovioHelpMessageClass : _BelrovioHelpMessage, BelrovioHelpMessage, __BelrovioHelpMessage_Event
     {
+        [DispId(1745027074)]
+        public virtual extern float x
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+            [DispId(1745027074)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+            [DispId(1745027074)]
+            [param: In]
+            set;
+        }
+        [DispId(1745027073)]
+        public virtual extern float Y
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+            [DispId(1745027073)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+            [DispId(1745027073)]
+            [param: In]
+            set;
+        }
+        [DispId(1745027072)]
+        public virtual extern string Message
+        {
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+            [DispId(1745027072)]
+            [return: MarshalAs(UnmanagedType.BStr)]
+            get;
+            [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
+            [DispId(1745027072)]
+            [param: In]
+            [param: MarshalAs(UnmanagedType.BStr)]
+            set;
+        }
         [return: MarshalAs(UnmanagedType.Struct)]
         [DispId(1610809348)]
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]

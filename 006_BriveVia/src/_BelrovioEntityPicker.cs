@@ -11,6 +11,12 @@ namespace BriveVia
     [TypeLibType((short) 0x10d0), Guid("BF30F591-6F6A-4325-A5C3-9109ECADF382"), ComImport]
     public interface _BelrovioEntityPicker
     {
+        [DispId(0x68030002)]
+        int FormID { [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x68030002)] get; [param: In] [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x68030002)] set; }
+        [DispId(0x68030001)]
+        int FormTypeID { [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x68030001)] get; [param: In] [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x68030001)] set; }
+        [DispId(0x68030000)]
+        string OLEConnectionString { [return: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x68030000)] get; [param: In, MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x68030000)] set; }
         /// <summary>
         /// Returns a VARIANT, so callers receive object.
         /// </summary>

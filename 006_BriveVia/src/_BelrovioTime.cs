@@ -11,6 +11,18 @@ namespace BriveVia
     [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     public interface _BelrovioTime
     {
+        [DispId(0x68030004)]
+        short Minute { [DispId(0x68030004)] get; [param: In] [DispId(0x68030004)] set; }
+        [DispId(0x68030003)]
+        short Hour { [DispId(0x68030003)] get; [param: In] [DispId(0x68030003)] set; }
+        [DispId(0x68030002), ComAliasName("stdole.OLE_COLOR")]
+        uint ForeColor { [return: ComAliasName("stdole.OLE_COLOR")] [DispId(0x68030002)] get; [param: In, ComAliasName("stdole.OLE_COLOR")] [DispId(0x68030002)] set; }
+        [DispId(0x68030001)]
+        bool Enabled { [DispId(0x68030001)] get; [param: In] [DispId(0x68030001)] set; }
+        [DispId(0x68030000), ComAliasName("stdole.OLE_COLOR")]
+        uint BackColor { [return: ComAliasName("stdole.OLE_COLOR")] [DispId(0x68030000)] get; [param: In, ComAliasName("stdole.OLE_COLOR")] [DispId(0x68030000)] set; }
+        [DispId(-512)]
+        stdole.StdFont Font { [return: MarshalAs(UnmanagedType.Interface)] [DispId(-512)] get; [param: In, MarshalAs(UnmanagedType.Interface)] [DispId(-512)] set; }
         [DispId(0x60030015)]
         [return: MarshalAs(UnmanagedType.BStr)]
         string GetTimeFormatted();
