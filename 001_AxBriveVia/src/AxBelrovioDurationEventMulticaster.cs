@@ -1,0 +1,52 @@
+using System;
+using System.Runtime.InteropServices;
+using System.Windows.Forms;
+using BriveVia;
+
+namespace AxBriveVia
+{
+    /// <summary>
+    /// ClassInterfaceType.None makes COM see only the implemented event interface, which is the one
+    /// the duration control calls into.
+    /// </summary>
+    [ClassInterface(ClassInterfaceType.None)]
+    public class AxBelrovioDurationEventMulticaster : __BelrovioDuration
+    {
+        
+        private AxBelrovioDuration parent;
+        
+        public AxBelrovioDurationEventMulticaster(AxBelrovioDuration parent)
+        {
+            this.parent = parent;
+        }
+        
+        public virtual void Change()
+        {
+            EventArgs e = new EventArgs();
+            // The wrapper, not the COM control, is passed as sender.
+            parent.RaiseOnChange(parent, e);
+        }
+
+        public virtual void DblClick()
+        {
+            EventArgs e = new EventArgs();
+            parent.RaiseOnDblClick(parent, e);
+        }
+
+        public virtual void KeyDown(ref short keyCode, ref short shift)
+        {
+            __BelrovioDuration_KeyDownEvent e = new __BelrovioDuration_KeyDownEvent(keyCode, shift);
+            parent.RaiseOnKeyDownEvent(parent, e);
+            // Copied back after the handlers run, so changed values reach the control.
+            keyCode = e.keyCode;
+            shift = e.shift;
+        }
+
+        public virtual void KeyPress(ref short keyAscii)
+        {
+            __BelrovioDuration_KeyPressEvent e = new __BelrovioDuration_KeyPressEvent(keyAscii);
+            parent.RaiseOnKeyPressEvent(parent, e);
+            keyAscii = e.keyAscii;
+        }
+    }
+}

@@ -1,0 +1,61 @@
+using System;
+using System.Runtime.InteropServices;
+using System.Windows.Forms;
+using BriveVia;
+
+namespace AxBriveVia
+{
+    /// <summary>
+    /// ClassInterfaceType.None makes COM see only the implemented event interface, which is the one
+    /// the selector calls into.
+    /// </summary>
+    [ClassInterface(ClassInterfaceType.None)]
+    public class AxBelrovioSelectorEventMulticaster : __BelrovioSelector
+    {
+        
+        private AxBelrovioSelector parent;
+        
+        public AxBelrovioSelectorEventMulticaster(AxBelrovioSelector parent)
+        {
+            this.parent = parent;
+        }
+        
+        public virtual void KeyPress(ref short keyAscii)
+        {
+            __BelrovioSelector_KeyPressEvent e = new __BelrovioSelector_KeyPressEvent(keyAscii);
+            parent.RaiseOnKeyPressEvent(parent, e);
+            // Written back so a handler's change to the character reaches the control.
+            keyAscii = e.keyAscii;
+        }
+
+        public virtual void KeyUp(ref short keyCode, ref short shift)
+        {
+            __BelrovioSelector_KeyUpEvent e = new __BelrovioSelector_KeyUpEvent(keyCode, shift);
+            parent.RaiseOnKeyUpEvent(parent, e);
+            keyCode = e.keyCode;
+            shift = e.shift;
+        }
+
+        public virtual void KeyDown(ref short keyCode, ref short shift)
+        {
+            __BelrovioSelector_KeyDownEvent e = new __BelrovioSelector_KeyDownEvent(keyCode, shift);
+            parent.RaiseOnKeyDownEvent(parent, e);
+            // Copied back after the handlers run, so changed values reach the control.
+            keyCode = e.keyCode;
+            shift = e.shift;
+        }
+
+        public virtual void Change()
+        {
+            EventArgs e = new EventArgs();
+            // The wrapper, not the COM control, is passed as sender.
+            parent.RaiseOnChange(parent, e);
+        }
+
+        public virtual void DblClick()
+        {
+            EventArgs e = new EventArgs();
+            parent.RaiseOnDblClick(parent, e);
+        }
+    }
+}
