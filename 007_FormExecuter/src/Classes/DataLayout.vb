@@ -1891,7 +1891,7 @@ Namespace Classes
                     newRule.Title = String.Concat(tempDataSet.Tables(defaultDataSetTableName).Rows(i)("Name"))
                     newRule.Type = Util.DBVal(String.Concat(tempDataSet.Tables(defaultDataSetTableName).Rows(i)("IsStoredProcedure")))
 
-                    newRule.Type = If(newRule.Type = RuleTypeEnum.SP, RuleTypeEnum.SP, RuleTypeEnum.Rule)
+                    newRule.Type = If(newRule.Type = RuleTypeEnum.SP, RuleTypeEnum.SP, RuleTypeEnum.Equation)
 
                     curForm.Rules.Add(newRule)
                 Next

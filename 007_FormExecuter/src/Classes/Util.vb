@@ -727,8 +727,8 @@ Public Class Util
 
     ''' <summary>
     ''' Inserts "/" every three characters from the right once the text is four or more characters
-    ''' long: 1234567 gives "1/234/567" and 1234 gives "1/234". ValueBy differs only in needing five
-    ''' characters, so it leaves 1234 as "1234".
+    ''' long: 1234567 gives "1/234/567" and 1234 gives "1/234". A leading minus is not counted, so
+    ''' -123 gives "-123". ValueBy does the same for AddSeperator.
     ''' </summary>
     Public Shared Function ValueOf(ByVal s1 As Decimal) As String
         Dim c, i As Integer
@@ -737,7 +737,7 @@ Public Class Util
         tString1 = ""
         c = Len(s)
         i = c
-        Do While i >= 4
+        Do While i >= If(s1 < 0, 5, 4)
             tString1 = "/" & Mid(s, i - 3 + 1, 3) & tString1
             i = i - 3
         Loop
@@ -787,7 +787,7 @@ Public Class Util
         Return (((IsNumericVBDBType(curType)) AndAlso (Trim(inName) = "زمان")) OrElse _
                         ((InStr(1, inName, " زمان ") > 0) OrElse (Left(inName, 5) = "زمان ") OrElse (Right(inName, 5) = " زمان")) OrElse _
                         ((IsNumericVBDBType(curType)) AndAlso (UCase(Right(inName, 5)) = UCase("CTime"))) OrElse _
-                        ((IsNumericVBDBType(curType)) AndAlso (UCase(Right(inName, 5)) = UCase("CِDure"))))
+                        ((IsNumericVBDBType(curType)) AndAlso (UCase(Right(inName, 5)) = UCase("CDure"))))
     End Function
 
 #End Region
@@ -958,7 +958,7 @@ Public Class Util
         tString1 = ""
         c = Len(s)
         i = c
-        Do While i > 4
+        Do While i >= If(s1 < 0, 5, 4)
             tString1 = "/" & Mid(s, i - 3 + 1, 3) & tString1
             i = i - 3
         Loop

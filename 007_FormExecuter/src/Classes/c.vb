@@ -182,5 +182,11 @@ Public Structure UserSessionrmation
     Public UserName As String
     Public PositionName As String
     Public EmployeeName As String
+    Public ConnectionString As String
+    Public OLEConnectionString As String
 End Structure
+
+Public Module Session
+    Public UserSession As UserSessionrmation
+End Module
 End Namespace

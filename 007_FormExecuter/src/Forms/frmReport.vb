@@ -79,7 +79,7 @@ Public Class frmReport
 
                         it = New ComboBoxItem
                         it.Caption = s & _
-                                     Util.IIf(Util.Right(s, 1) = "\", "", "\") & _
+                                     Classes.Util.IIf(Classes.Util.Right(s, 1) = "\", "", "\") & _
                                      .Fields("FilePath").ToString()
                         it.Value = DBVal(.Fields("RowNumber").ToString)
 

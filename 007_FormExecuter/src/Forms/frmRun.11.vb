@@ -302,8 +302,6 @@ Partial Public Class frmRun
 
 #Region "ClassDeclaration"
 
-    Public RelControlID As String
-    Private TableName, FormDesc, CurWhereClause, Code As String : Private SavedByUser As Boolean
 
 #End Region
 

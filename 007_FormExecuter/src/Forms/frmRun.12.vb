@@ -7,14 +7,6 @@ Partial Public Class frmRun
     Inherits Office2007Form
 
 
-    Private FormDesc As String
-    Private CurInvokedValueStr As String
-
-    Private IsFinalizedMasterForm As Boolean
-    Private HasImage As Boolean
-
-    Private systemID As Long
-
 #Region "Runview"
 
     ''' <summary>

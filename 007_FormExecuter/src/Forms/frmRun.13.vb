@@ -8,7 +8,6 @@ Namespace Forms
 
 #Region " Stuff "
 
-        Private AllowCellChange As Boolean
 #End Region
         ''' <summary>
         ''' Resets every indexed control to its passed-in or default value. It then filters

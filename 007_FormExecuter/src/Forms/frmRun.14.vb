@@ -110,7 +110,7 @@ Partial Public Class frmRun
                         End If
                     End If
                 Case 3
-                    btn.Enabled = IIf((formMode = FormStatus.Edit), True, False)
+                    btn.Enabled = Interaction.IIf((formMode = FormStatus.Edit), True, False)
                     If isTempSave AndAlso (Code <> "") Then
                         If btn.Enabled Then
                             btn.Enabled = False
@@ -140,11 +140,11 @@ Partial Public Class frmRun
                         End If
                     End If
                 Case 8
-                    btn.Enabled = IIf((formMode = FormStatus.Edit), True, False)
+                    btn.Enabled = Interaction.IIf((formMode = FormStatus.Edit), True, False)
                 Case 9
                     btn.Enabled = True
                 Case 10
-                    btn.Enabled = IIf((formMode = FormStatus.Edit), True, False)
+                    btn.Enabled = Interaction.IIf((formMode = FormStatus.Edit), True, False)
                 Case 11
                     btn.Enabled = True
                 Case 12

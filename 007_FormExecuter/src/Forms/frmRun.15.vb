@@ -7,7 +7,6 @@ Namespace Forms
 Partial Public Class frmRun
     Inherits DevComponents.DotNetBar.Office2007Form
 #Region "Variables"
-    Dim isTempSave As Boolean
 #End Region
 
 #Region "HandleOperationMode"

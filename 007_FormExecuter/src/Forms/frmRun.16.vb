@@ -18,8 +18,6 @@ Partial Public Class frmRun
     '-----------------------------
 
     '----------------------------
-    Dim Seperator As String
-    Dim HasToolbar As Boolean
 
 #Region "Form Properties"
     ''' <summary>
@@ -391,7 +389,7 @@ Partial Public Class frmRun
         ' Centres the form on the primary screen's working area using integer division, before any
         ' controls are loaded.
         Me.Top = (Screen.PrimaryScreen.WorkingArea.Height - NewHeight) \ 2
-        Me.Left = (Screen.PrimaryScreen.WorkingArea.Width - NewWidth) \ 2
+        MyBase.Left = (Screen.PrimaryScreen.WorkingArea.Width - NewWidth) \ 2
         isTempSave = False
 
         t = Date.Now
@@ -470,7 +468,7 @@ Partial Public Class frmRun
             ' form is centred again on the primary screen's working area using its actual size.
             If NewHeight < Me.Height OrElse NewWidth < Me.Width Then
                 Me.Top = (Screen.PrimaryScreen.WorkingArea.Height - Me.Height) \ 2
-                Me.Left = (Screen.PrimaryScreen.WorkingArea.Width - Me.Width) \ 2
+                MyBase.Left = (Screen.PrimaryScreen.WorkingArea.Width - Me.Width) \ 2
             End If
         End If
         DataHub.rssqlCommon1.Close()

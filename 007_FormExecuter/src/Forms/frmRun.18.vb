@@ -11,7 +11,6 @@ Partial Public Class frmRun
     'Particular****************************
     '***************************************
 
-    Dim FieldCodeType As String
 
 #End Region
     Private Sub formChanged()

@@ -45,6 +45,8 @@ Partial Public Class frmRun
     Private Enum OperationModeEnum
         op_Design
         op_Run
+        op_New = -1
+        op_Edit = 1
     End Enum
 
     Structure AssignmentStruct

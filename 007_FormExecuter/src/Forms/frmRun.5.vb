@@ -15,18 +15,9 @@ Partial Public Class frmRun
 
 
     Public Event _Cancel As EventHandler
-    ''' <summary>
-    ''' Holds a clause of the form column=value. Handlers take the record ID from the text after the
-    ''' first "=".
-    ''' </summary>
-    Private CurWhereClause As String
-    Private Code As String
-    Private ProcessStepIDs As String
-    Private IsFormFinalSaved As Boolean
-    ''' <summary>
-    ''' When this is 5, final saves refuse an empty Code and temporary saves clear the Code.
-    ''' </summary>
-    Private CodingMethodTypeID As Long
+    ' CurWhereClause (declared in frmRun.Designer.vb) holds a clause of the form column=value. Handlers
+    ' take the record ID from the text after the first "=".
+    ' When CodingMethodTypeID is 5, final saves refuse an empty Code and temporary saves clear the Code.
 
 #End Region
 

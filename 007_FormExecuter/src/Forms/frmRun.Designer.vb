@@ -8,6 +8,7 @@ Partial Class frmRun
     Public Event DblClick As EventHandler
     Public Event Changed As EventHandler
     Public Event Unload As EventHandler
+    Public Event InformationSaved As EventHandler
     Private picture As System.Windows.Forms.PictureBox
     Private components As System.ComponentModel.IContainer = Nothing
 
@@ -495,6 +496,8 @@ Partial Class frmRun
         NonformClearShow = True
     End Function
     Private Sub FillUserSession()
+        UserSession.ConnectionString = ConnectionString
+        UserSession.OLEConnectionString = OLEConnectionString
         If DataHub.rssqlCommon2.State <> ADORecordSetStates.adStateClosed Then DataHub.rssqlCommon2.Close()
         DataHub.rssqlCommon2.Open("select UserName from tbluser where id = " & UserSession.ID)
         If DataHub.rssqlCommon2.RecordCount > 0 Then UserSession.UserName = DataHub.rssqlCommon2.Fields("UserName").ToString & ""

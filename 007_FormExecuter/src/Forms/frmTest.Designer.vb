@@ -20,7 +20,18 @@ Partial Class frmTest
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.button1 = New System.Windows.Forms.Button()
         Me.SuspendLayout()
+        '
+        'button1
+        '
+        Me.button1.Location = New System.Drawing.Point(12, 12)
+        Me.button1.Name = "button1"
+        Me.button1.Size = New System.Drawing.Size(75, 23)
+        Me.button1.TabIndex = 0
+        Me.button1.Text = "button1"
+        Me.button1.UseVisualStyleBackColor = True
+        AddHandler Me.button1.Click, AddressOf Me.button1_Click
         '
         'frmTest
         '
@@ -28,11 +39,14 @@ Partial Class frmTest
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.ControlDark
         Me.ClientSize = New System.Drawing.Size(625, 370)
+        Me.Controls.Add(Me.button1)
         Me.Name = "frmTest"
         Me.Text = "frmTest"
         Me.ResumeLayout(False)
 
     End Sub
+
+    Private button1 As System.Windows.Forms.Button
 
     Private axcomEntityPicker11 As AxBriveVia.AxBelrovioEntityPicker
 

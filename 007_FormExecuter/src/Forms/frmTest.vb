@@ -13,7 +13,7 @@ Public Class frmTest
     ''' apartment.
     ''' </summary>
     <STAThread()> _
-    Private Shared Sub Main()
+    Public Shared Sub Main()
         Application.Run(New frmTest)
     End Sub
 
