@@ -58,6 +58,7 @@ Public Class frmReport
                                  ByVal MediaType2 As String) As Boolean
 
         Dim s As String = ""
+        Me.[cType] = MediaType1
         Me.cmbPath.Items.Clear()
         Me.cmbReport.Items.Clear()
         Me.cmbPath.DisplayMember = "Caption"

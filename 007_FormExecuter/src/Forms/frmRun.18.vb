@@ -581,7 +581,7 @@ Partial Public Class frmRun
         Dim Succeed As Boolean = False
         Dim cmb As System.Windows.Forms.Control
 
-        If Not CType(cmd(cmd_index), System.Windows.Forms.Control).Enabled Then Return False
+        If Not CType(bti(cmd_index), DevComponents.DotNetBar.ButtonItem).Enabled Then Return False
         cmb = Me.ControlWhoseColumnName("ID")
         Succeed = getValueOfControl(cmb, ID, WHEREClause, ColName, sTable)
         If Not Succeed OrElse Not (Val(ID) > 0) Then Return False

@@ -20,7 +20,7 @@ Namespace Forms
             Dim ExitID As Integer = -1
             Dim ctrl As System.Windows.Forms.Control
 
-            If CType(cmd(cmd_index), System.Windows.Forms.Control).Enabled Then
+            If CType(bti(cmd_index), DevComponents.DotNetBar.ButtonItem).Enabled Then
                 ctrl = ControlWhoseColumnName("ID")
                 HasValue = getValueOfControl(ctrl, PKID, sValue2, sValue3, sValue4)
                 If HasValue AndAlso Val(PKID) > 0 Then

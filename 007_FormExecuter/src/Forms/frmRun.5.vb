@@ -657,6 +657,7 @@ Partial Public Class frmRun
                     Dim ParmValueStr As String = Replace(GetParamterValueStr([Property](btiX.Tag, "ParameterValuestring"), "string"), ":", "&")
                     Dim str1 As String = Replace(GetParamterValueStr([Property](btiX.Tag, "InvokedValueString"), "string"), ":", "&")
                     Dim frm As New frmFlex
+                    frm.OLEConnectionString = Me.OLEConnectionString
                     frm.View(parmValue, ParmValueStr, str1)
 
                 End If
