@@ -10,7 +10,7 @@ using System.Security.Permissions;
 /// Wrapper for the style control. It exposes only DoXPStyle and raises no .NET events, although a
 /// sink is still connected.
 /// </summary>
-[ClsidAttribute("{226bec84-4c4d-4df1-8881-ee3c39f24fed}")]
+[AxHost.ClsidAttribute("{226bec84-4c4d-4df1-8881-ee3c39f24fed}")]
 [DesignTimeVisible(true)]
 public class AxBelrovioBody : AxHost
 {
