@@ -175,7 +175,7 @@ Public Structure RuleType
     Public Type As RuleTypeEnum
 End Structure
 
-Public Structure UserSessionrmation
+Public Structure UserInformation
     Public ID As Integer
     Public PositionID As Integer
     Public EmployeeID As Integer
@@ -187,6 +187,6 @@ Public Structure UserSessionrmation
 End Structure
 
 Public Module Session
-    Public UserSession As UserSessionrmation
+    Public UserSession As UserInformation
 End Module
 End Namespace
