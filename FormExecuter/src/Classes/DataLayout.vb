@@ -628,29 +628,29 @@ Namespace Classes
         End Function
 
         '_________________________________________________________________________________________________________
-        Public Function GetCaptionInLanguageuage(ByVal captionID As Long) As String
+        Public Function GetCaptionInLanguage(ByVal captionID As Long) As String
             '_________________________________________________________________________________________________________
-            Return GetCaptionInLanguageuage(captionID, 5, False)
+            Return GetCaptionInLanguage(captionID, 5, False)
         End Function
 
         '_________________________________________________________________________________________________________
-        Public Function GetCaptionInLanguageuage(ByVal captionID As Long, _
-                                                  ByVal LanguageuageID As Integer) As String
+        Public Function GetCaptionInLanguage(ByVal captionID As Long, _
+                                                  ByVal LanguageID As Integer) As String
             '_________________________________________________________________________________________________________
-            Return GetCaptionInLanguageuage(captionID, LanguageuageID, False)
+            Return GetCaptionInLanguage(captionID, LanguageID, False)
         End Function
 
         '_________________________________________________________________________________________________________
-        Public Function GetCaptionInLanguageuage(ByVal captionID As Long, _
-                                                  ByVal persistLanguageuage As Boolean) As String
+        Public Function GetCaptionInLanguage(ByVal captionID As Long, _
+                                                  ByVal persistLanguage As Boolean) As String
             '_________________________________________________________________________________________________________
-            Return GetCaptionInLanguageuage(captionID, 5, persistLanguageuage)
+            Return GetCaptionInLanguage(captionID, 5, persistLanguage)
         End Function
 
         '_________________________________________________________________________________________________________
-        Public Function GetCaptionInLanguageuage(ByVal captionID As Long, _
-                                                  ByVal LanguageuageID As Integer, _
-                                                  ByVal persistLanguageuage As Boolean) As String
+        Public Function GetCaptionInLanguage(ByVal captionID As Long, _
+                                                  ByVal LanguageID As Integer, _
+                                                  ByVal persistLanguage As Boolean) As String
             '_________________________________________________________________________________________________________
 
             Dim controlTitle As String = ""

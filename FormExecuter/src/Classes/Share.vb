@@ -508,15 +508,15 @@ Namespace Classes
         ''' <summary>
         ''' 1-based like VB InStr. 0 means not found.
         ''' </summary>
-        Public Shared Function InStr(ByVal maInStr As String, ByVal findStr As String) As Integer
-            Return maInStr.IndexOf(findStr) + 1
+        Public Shared Function InStr(ByVal mainStr As String, ByVal findStr As String) As Integer
+            Return mainStr.IndexOf(findStr) + 1
         End Function
 
         ''' <summary>
         ''' startIndex is 1-based; 1 searches from the first character.
         ''' </summary>
-        Public Shared Function InStr(ByVal startIndex As Integer, ByVal maInStr As String, ByVal findStr As String) As Integer
-            Return maInStr.IndexOf(findStr, startIndex - 1) + 1
+        Public Shared Function InStr(ByVal startIndex As Integer, ByVal mainStr As String, ByVal findStr As String) As Integer
+            Return mainStr.IndexOf(findStr, startIndex - 1) + 1
         End Function
 
         Public Shared Function IIf(ByVal Condition As Boolean, ByVal trueNum As Integer,  _

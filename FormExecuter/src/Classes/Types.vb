@@ -144,7 +144,7 @@ Public Structure FormInformation
     Public FormTypeID As Long
     Public WhereClause As String
     Public LightColor As Color
-    Public DorkColor As Color
+    Public DarkColor As Color
     Public MidColor As Color
     Public ForeColor As Color
     Public TableName As String

@@ -494,17 +494,17 @@ Public Class Util
     ''' This overload ignores case; the overload with a start index does not. Both return 1-based
     ''' positions, and 0 when not found.
     ''' </summary>
-    Public Shared Function InStr(ByVal maInStr As String, ByVal findStr As String) As Integer
-        Return (maInStr.ToLower.IndexOf(findStr.ToLower) + 1)
+    Public Shared Function InStr(ByVal mainStr As String, ByVal findStr As String) As Integer
+        Return (mainStr.ToLower.IndexOf(findStr.ToLower) + 1)
     End Function
     ''' <summary>
     ''' A start of 0 or less is treated as 1.
     ''' </summary>
-    Public Shared Function InStr(ByVal startIndex As Integer, ByVal maInStr As String, ByVal findStr As String) As Integer
+    Public Shared Function InStr(ByVal startIndex As Integer, ByVal mainStr As String, ByVal findStr As String) As Integer
         If startIndex > 0 Then
-            Return (maInStr.IndexOf(findStr, startIndex - 1) + 1)
+            Return (mainStr.IndexOf(findStr, startIndex - 1) + 1)
         Else
-            Return (maInStr.IndexOf(findStr, 0) + 1)
+            Return (mainStr.IndexOf(findStr, 0) + 1)
         End If
     End Function
     ''' <summary>

@@ -235,7 +235,7 @@ Partial Public Class frmRun
         Dim GrantViewDetail As String
         Dim strSQL As String = ""
         Dim FormCaption As String
-        Dim Controller As String = ""
+        Dim KeyValue As String = ""
         Using rs As FormExecuter.Classes.ADORecordSet = DataHub.rssqlCommon1
             With rs
                 If .State = ADORecordSetStates.adStateOpen Then .Close()
@@ -275,11 +275,11 @@ Partial Public Class frmRun
                             End Try
                         End If
                     Case "view"
-                        If getPrimaryKeyControl(Controller) Then
+                        If getPrimaryKeyControl(KeyValue) Then
                             If FormExecuter.Classes.Util.CreateComObject(cmd, OPTDLL) Then
                                 FormExecuter.Classes.Util.SetControlUserProperties(cmd)
                                 Try
-                                    CallByName(cmd, "View", CallType.Method, Controller)
+                                    CallByName(cmd, "View", CallType.Method, KeyValue)
                                 Catch
                                 End Try
                             End If
@@ -294,9 +294,9 @@ Partial Public Class frmRun
                                     Catch
                                     End Try
                                 Case "view"
-                                    If getPrimaryKeyControl(Controller) Then FormExecuter.Classes.Util.SetControlUserProperties(cmd)
+                                    If getPrimaryKeyControl(KeyValue) Then FormExecuter.Classes.Util.SetControlUserProperties(cmd)
                                     Try
-                                        CallByName(cmd, "View", CallType.Method, Controller)
+                                        CallByName(cmd, "View", CallType.Method, KeyValue)
                                     Catch
                                     End Try
                             End Select
@@ -314,9 +314,9 @@ Partial Public Class frmRun
                             Catch
                             End Try
                         Case "view"
-                            If getPrimaryKeyControl(Controller) Then FormExecuter.Classes.Util.SetControlUserProperties(cmd)
+                            If getPrimaryKeyControl(KeyValue) Then FormExecuter.Classes.Util.SetControlUserProperties(cmd)
                             Try
-                                CallByName(cmd, "View", CallType.Method, Controller)
+                                CallByName(cmd, "View", CallType.Method, KeyValue)
                             Catch
                             End Try
                     End Select

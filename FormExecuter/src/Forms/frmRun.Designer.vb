@@ -288,11 +288,11 @@ Partial Class frmRun
         If startIndex > InStr.Length Then Return ""
         Return InStr.Substring(startIndex - 1)
     End Function
-    Public Overloads Shared Function InStr(ByVal maInStr As String, ByVal findStr As String) As Integer
-        Return maInStr.IndexOf(findStr) + 1
+    Public Overloads Shared Function InStr(ByVal mainStr As String, ByVal findStr As String) As Integer
+        Return mainStr.IndexOf(findStr) + 1
     End Function
-    Public Overloads Shared Function InStr(ByVal startIndex As Integer, ByVal maInStr As String, ByVal findStr As String) As Integer
-        Return maInStr.IndexOf(findStr, startIndex - 1) + 1
+    Public Overloads Shared Function InStr(ByVal startIndex As Integer, ByVal mainStr As String, ByVal findStr As String) As Integer
+        Return mainStr.IndexOf(findStr, startIndex - 1) + 1
     End Function
     Public Shadows Function Trim(ByVal InStr As String) As String
         Return InStr.Trim

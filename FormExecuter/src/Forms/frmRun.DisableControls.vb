@@ -38,7 +38,7 @@ Partial Public Class frmRun
         Dim currencyCtl As AxBelrovioCurrency
         Dim checkBox As DevComponents.DotNetBar.Controls.CheckBoxX
         Dim checkSelect As DevComponents.DotNetBar.Controls.CheckBoxX
-        Dim BelrovioCWort As DevComponents.DotNetBar.Controls.TextBoxX
+        Dim workTextBox As DevComponents.DotNetBar.Controls.TextBoxX
         Dim columnName As String
         Dim rss As ADORecordSet
 
@@ -453,8 +453,8 @@ Partial Public Class frmRun
 
         ' These text boxes are shown only in Edit mode.
         For iIndex = 0 To BelrovioCWork.Count - 1
-            BelrovioCWort = BelrovioCWork.Item(iIndex)
-            BelrovioCWort.Visible = (formMode = FormStatus.Edit)
+            workTextBox = BelrovioCWork.Item(iIndex)
+            workTextBox.Visible = (formMode = FormStatus.Edit)
         Next iIndex
 
         rss = DataHub.rssqlBelrovioFormSecurePositions
@@ -501,10 +501,10 @@ Partial Public Class frmRun
 
             End If
         End Try
-        ' EndableSaveButtons runs first, and the loop after it disables CMD_SAVE, CMD_TEMP_SAVE
+        ' EnableDisableSaveButtons runs first, and the loop after it disables CMD_SAVE, CMD_TEMP_SAVE
         ' and CMD_CANCEL whatever it set. CMD_FINAL_SAVE is also disabled in Add mode. Names are
         ' compared in upper case.
-        EndableSaveButtons()
+        EnableDisableSaveButtons()
         For iIndex = 0 To bti.Count - 1
             btn = bti.Item(iIndex)
             If ((UCase([Property](btn.Tag, "Name")) = "CMD_SAVE") OrElse _

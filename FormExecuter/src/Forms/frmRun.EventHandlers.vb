@@ -86,9 +86,9 @@ Namespace Forms
 
         Private Sub txt_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
             If CodingMethodTypeID <> 5 Then
-                EndableSaveButtons()
+                EnableDisableSaveButtons()
             ElseIf Not (UCase([Property](CType(sender, System.Windows.Forms.Control).Tag, "ColumnName")) = "CODE" AndAlso isTempSave) Then
-                EndableSaveButtons()
+                EnableDisableSaveButtons()
             End If
         End Sub
 

@@ -11,7 +11,7 @@ Partial Public Class frmRun
 
 #Region "HandleOperationMode"
 
-    Private Sub EndableSaveButtons()      'EnableDisableSaveButtons
+    Private Sub EnableDisableSaveButtons()
         Dim i As Integer
         Dim p_bolEnable As Boolean
 
@@ -204,7 +204,7 @@ Partial Public Class frmRun
 
         formMode = FormStatus.Add
         DisableControls()
-        EndableSaveButtons()
+        EnableDisableSaveButtons()
         CheckRules(Nothing)
         FocusToFirstControl()
         Return True
@@ -214,7 +214,7 @@ Partial Public Class frmRun
 
         formMode = FormStatus.None
         DisableControls()
-        EndableSaveButtons()
+        EnableDisableSaveButtons()
         CheckRules(Nothing)
         FocusToFirstControl()
         Return True

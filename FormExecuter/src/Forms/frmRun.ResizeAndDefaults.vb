@@ -315,11 +315,11 @@ Partial Public Class frmRun
                                 Exit Sub
                             End If
                         End If
-                        Dim PrimaryKeyKeyName As String
-                        PrimaryKeyKeyName = ""
-                        getPrimaryKeyControl(PrimaryKeyKeyName)
+                        Dim PrimaryKeyValue As String
+                        PrimaryKeyValue = ""
+                        getPrimaryKeyControl(PrimaryKeyValue)
                         If IsCmdAllocateNumber(Index) Then
-                            If DataHub.spBelrovioLockForm(FormID, DBVal(PrimaryKeyKeyName), UserSession.ID) <> 0 Then
+                            If DataHub.spBelrovioLockForm(FormID, DBVal(PrimaryKeyValue), UserSession.ID) <> 0 Then
                                 FarsiMessageBox("خطا", "در حال حاضر فرد دیگری در حال تخصیص شماره می باشد.")
                             End If
                         End If
@@ -327,7 +327,7 @@ Partial Public Class frmRun
                             RunStoredprocedure([Property](.Tag, "CallSp"))
                         End If
                         If IsCmdAllocateNumber(Index) Then
-                            DataHub.spBelrovioUnlockForm(FormID, DBVal(PrimaryKeyKeyName), UserSession.ID)
+                            DataHub.spBelrovioUnlockForm(FormID, DBVal(PrimaryKeyValue), UserSession.ID)
                         End If
                         If formMode = Util.FormStatus.Edit Then
                             If CheckAssignCodeValue() Then

@@ -397,8 +397,8 @@ Partial Public Class frmRun
                     Try
                         rssql.Open(ValsStr)
                     Catch ex As System.SystemException
-                        Dim xx As Integer = CInt(GetType(System.Exception).InvokeMember("HResult", System.Reflection.BindingFlags.DeclaredOnly Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.GetProperty, Nothing, ex, Nothing))
-                        If xx = -2147217873 Then
+                        Dim hResult As Integer = CInt(GetType(System.Exception).InvokeMember("HResult", System.Reflection.BindingFlags.DeclaredOnly Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.GetProperty, Nothing, ex, Nothing))
+                        If hResult = -2147217873 Then
                             FarsiMessageBox("خطا در ثبت", "این اطلاعات قبلا وارد شده است. اطلاعات تکراری است.")
                             Return False
                         End If
@@ -406,7 +406,7 @@ Partial Public Class frmRun
                             FarsiMessageBox("اشکال در ثبت", ex.Message.Substring(ex.Message.IndexOf("@@") + 2, ex.Message.IndexOf("##") - ex.Message.IndexOf("@@") - 2))
                             Return False
                         End If
-                        If xx <> 0 Then
+                        If hResult <> 0 Then
                             FormError.DisplayError(Classes.Err.Number, "ثبت اطلاعات با اشکال مواجه شد.", Classes.Err.Description)
                             Return False
                         End If
@@ -588,8 +588,8 @@ Partial Public Class frmRun
                         Try
                             rssql.Open(SetStr)
                         Catch ex As System.SystemException
-                            Dim xx As Integer = CInt(GetType(System.Exception).InvokeMember("HResult", System.Reflection.BindingFlags.DeclaredOnly Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.GetProperty, Nothing, ex, Nothing))
-                            If xx = -2147217873 Then
+                            Dim hResult As Integer = CInt(GetType(System.Exception).InvokeMember("HResult", System.Reflection.BindingFlags.DeclaredOnly Or System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic Or System.Reflection.BindingFlags.GetProperty, Nothing, ex, Nothing))
+                            If hResult = -2147217873 Then
                                 FarsiMessageBox("خطا در ثبت", "این اطلاعات قبلا وارد شده است. اطلاعات تکراری است.")
                                 Return False
                             End If
@@ -597,7 +597,7 @@ Partial Public Class frmRun
                                 FarsiMessageBox("اشکال در ثبت", ex.Message.Substring(ex.Message.IndexOf("@@") + 2, ex.Message.IndexOf("##") - ex.Message.IndexOf("@@") - 2))
                                 Return False
                             End If
-                            If xx <> 0 Then
+                            If hResult <> 0 Then
                                 FormError.DisplayError(Classes.Err.Number, "ثبت اطلاعات با اشکال مواجه شد.", Classes.Err.Description)
                                 Return False
                             End If

@@ -163,7 +163,7 @@ Partial Public Class frmRun
     Private Sub slt_Change(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim CurCommand As String = ""
         Dim slt As AxBriveVia.AxBelrovioSelector = sender
-        EndableSaveButtons()
+        EnableDisableSaveButtons()
         If isAccountingView(slt.ViewMajor) Then
             getAccountIDLocationTime(slt.ID)
             ' Account location and time are filled from the selected account before the general
@@ -178,7 +178,7 @@ Partial Public Class frmRun
     End Sub
 
     Private Sub dat_Changed(ByVal sender As Object, ByVal e As System.EventArgs)
-        EndableSaveButtons()
+        EnableDisableSaveButtons()
         Dim dat As AxBriveVia.AxBelrovioDate = sender
         CopyToControls()
         CheckRules(dat)
@@ -186,7 +186,7 @@ Partial Public Class frmRun
     End Sub
 
     Private Sub chk_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        EndableSaveButtons()
+        EnableDisableSaveButtons()
         Dim chk As DevComponents.DotNetBar.Controls.CheckBoxX = sender
         CopyToControls()
         CheckRules(chk)
@@ -194,11 +194,11 @@ Partial Public Class frmRun
     End Sub
 
     Private Sub gmy_Change(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        EndableSaveButtons()
+        EnableDisableSaveButtons()
     End Sub
 
     Private Sub dur_Change(ByVal sender As Object, ByVal e As System.EventArgs)
-        EndableSaveButtons()
+        EnableDisableSaveButtons()
     End Sub
 
     Private Sub dur_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -209,7 +209,7 @@ Partial Public Class frmRun
     End Sub
 
     Private Sub tim_Change(ByVal sender As Object, ByVal e As System.EventArgs)
-        EndableSaveButtons()
+        EnableDisableSaveButtons()
 
     End Sub
 

@@ -82,14 +82,14 @@ Partial Public Class frmRun
     ''' </summary>
     Private Function DoExtendedWork(ByVal btn As DevComponents.DotNetBar.ButtonItem) As Boolean
         Dim mDoc As String = ""
-        Dim FimalTypeFormID As Integer
+        Dim RecordID As Integer
 
         ' This block runs only when OperationTypeID is 7 or 19. For example, 7 or 19 runs the
         ' posting and 8 skips it, and the function still returns True.
         If Not (DBVal([Property](btn.Tag, "OperationTypeID")) <> 7 AndAlso DBVal([Property](btn.Tag, "OperationTypeID")) <> 19) Then
 
             ' Utility ------------------------------------------------------------
-            Dim CntXXX As Integer
+            Dim ACIRecordID As Integer
             Dim FindCntl As Control
             Dim ACIExists As Boolean
 
@@ -117,19 +117,19 @@ Partial Public Class frmRun
                             ' Without that control, nothing is posted.
                             FindCntl = ControlWhoseColumnName("ID")
                             If FindCntl IsNot Nothing Then
-                                CntXXX = DBVal(ControlValue(DBVal([Property](FindCntl.Tag, "ControlID"))))
+                                ACIRecordID = DBVal(ControlValue(DBVal([Property](FindCntl.Tag, "ControlID"))))
                                 ' End Utility --------------------------------------------------------
 
                                 FormExecuter.Classes.Err.Clear()
                                 ' Earlier transactions for this record are deleted first, so
                                 ' posting again on each save replaces them rather than adding
                                 ' copies.
-                                DataHub.rssqlDynamic.Source = "Delete tblACITrans Where FormTypeID=" & FormID & " and FormID=" & CntXXX
+                                DataHub.rssqlDynamic.Source = "Delete tblACITrans Where FormTypeID=" & FormID & " and FormID=" & ACIRecordID
                                 DataHub.rssqlDynamic.Open()
 
                                 ' A return of -1 means the debit and credit did not balance. It is
                                 ' checked before Err.Number, so it gets its own message.
-                                Dim ret As Integer = DataHub.spACIAutoTrans(CntXXX, FormID, Classes.UserSession.ID)
+                                Dim ret As Integer = DataHub.spACIAutoTrans(ACIRecordID, FormID, Classes.UserSession.ID)
                                 If (ret = -1) Then
                                     FormExecuter.Classes.FormError.DisplayError(FormExecuter.Classes.Err.Number, "اشکال در تراز نشدن بدهکار و بستانکار سند حسابداری.", FormExecuter.Classes.Err.Description, "خطا")
                                 ElseIf FormExecuter.Classes.Err.Number <> 0 Then
@@ -137,7 +137,7 @@ Partial Public Class frmRun
                                 Else
                                     ' Related-form links are written only after the posting
                                     ' succeeds.
-                                    DoExtendedRelatedForms(FormID, CntXXX, TableName, "tblACITrans", True)
+                                    DoExtendedRelatedForms(FormID, ACIRecordID, TableName, "tblACITrans", True)
                                 End If
                             End If
                         End If
@@ -166,19 +166,19 @@ Partial Public Class frmRun
                         ' Utility
                         FindC = ControlWhoseColumnName("ID")
                         If FindC IsNot Nothing Then
-                            FimalTypeFormID = DBVal(ControlValue(DBVal([Property](FindC.Tag, "ControlID"))))
+                            RecordID = DBVal(ControlValue(DBVal([Property](FindC.Tag, "ControlID"))))
                             ' End Utility
 
                             FormExecuter.Classes.Err.Clear()
-                            DataHub.spInvAutoDoc(FimalTypeFormID, FormID, mDoc)
+                            DataHub.spInvAutoDoc(RecordID, FormID, mDoc)
                             If FormExecuter.Classes.Err.Number <> 0 Then
                                 FormExecuter.Classes.FormError.DisplayError(FormExecuter.Classes.Err.Number, "ثبت اسناد انبار مربوط به این فرم با اشکال مواجه شد.", FormExecuter.Classes.Err.Description, "خطا")
                             Else
                                 ' Both the entry and exit tables are linked.
                                 ' DoExtendedRelatedForms inserts a link only when a row exists in
                                 ' that table.
-                                DoExtendedRelatedForms(FormID, FimalTypeFormID, TableName, "tblInvEnter", True)
-                                DoExtendedRelatedForms(FormID, FimalTypeFormID, TableName, "tblInvExit", True)
+                                DoExtendedRelatedForms(FormID, RecordID, TableName, "tblInvEnter", True)
+                                DoExtendedRelatedForms(FormID, RecordID, TableName, "tblInvExit", True)
                             End If
                         End If
                     End If
@@ -194,12 +194,12 @@ Partial Public Class frmRun
     ''' is no primary key value.
     ''' </summary>
     Private Sub UpdateLogTable()
-        Dim FimalTypeFormID As Integer
+        Dim RecordID As Integer
         Dim MyBelrovioSP As ArrayList
         Dim WhereID As String = ""
 
         If Not getPrimaryKeyControl(WhereID) Then Exit Sub
-        FimalTypeFormID = DBVal(WhereID)
+        RecordID = DBVal(WhereID)
 
         If DataHub.rssqlCommand3.State <> FormExecuter.Classes.ADORecordSetStates.adStateClosed Then DataHub.rssqlCommand3.Close()
 
@@ -207,7 +207,7 @@ Partial Public Class frmRun
         Try
             MyBelrovioSP = New ArrayList
             MyBelrovioSP.Add(FormID)
-            MyBelrovioSP.Add(FimalTypeFormID)
+            MyBelrovioSP.Add(RecordID)
             MyBelrovioSP.Add(Classes.UserSession.ID)
             DataHub.RunSP("spBelrovioUpdateLOG", MyBelrovioSP)
         Catch
@@ -258,7 +258,7 @@ Partial Public Class frmRun
         Dim ppos As Integer
 
         Dim WithoutConditionsProcessStepIDs As String
-        Dim KJI As Integer
+        Dim spacePos As Integer
         Dim tmppos As Integer
 
         BelrovioWFWorkID = -1
@@ -303,19 +303,19 @@ Partial Public Class frmRun
 
                     ' The time comes from the database server, not the client clock. The loop
                     ' finds the first ":" and walks back to the space before it. For the field
-                    ' text "X 14:05:09", ppos is 5, KJI stops at 2, and Right keeps 9 characters,
+                    ' text "X 14:05:09", ppos is 5, spacePos stops at 2, and Right keeps 9 characters,
                     ' " 14:05:09".
                     DataHub.rssqlCommon2.Source = "select getDate() "
                     DataHub.rssqlCommon2.Open()
                     If DataHub.rssqlCommon2.RecordCount > 0 Then
 
                         ppos = InStr(1, DataHub.rssqlCommon2.Fields(0).ToString(), ":")
-                        KJI = ppos - 1
+                        spacePos = ppos - 1
 
-                        Do While KJI > 1 AndAlso Mid(DataHub.rssqlCommon2.Fields(0).ToString(), KJI, 1) <> " "
-                            KJI = KJI - 1
+                        Do While spacePos > 1 AndAlso Mid(DataHub.rssqlCommon2.Fields(0).ToString(), spacePos, 1) <> " "
+                            spacePos = spacePos - 1
                         Loop
-                        gtcCurrentTime.SetTime(DateTime.Parse(Strings.Right(DataHub.rssqlCommon2.Fields(0).ToString(), Len(DataHub.rssqlCommon2.Fields(0).ToString()) - KJI + 1)))
+                        gtcCurrentTime.SetTime(DateTime.Parse(Strings.Right(DataHub.rssqlCommon2.Fields(0).ToString(), Len(DataHub.rssqlCommon2.Fields(0).ToString()) - spacePos + 1)))
 
                     End If
                     DataHub.rssqlCommon2.Close()
