@@ -321,8 +321,7 @@ Public Class Util
         pMonth = Integer.Parse(parsDate.Substring(5, 2))
         pDay = Integer.Parse(parsDate.Substring(8, 2))
         Dim pc As New System.Globalization.PersianCalendar
-        Dim chrisDate As Date = pc.ToDateTime(pYear, pMonth, pDay, 0, 0, 0, 0)
-        Return chrisDate
+        Return pc.ToDateTime(pYear, pMonth, pDay, 0, 0, 0, 0)
     End Function
 
     ''' <summary>

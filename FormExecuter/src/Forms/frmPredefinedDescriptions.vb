@@ -58,7 +58,7 @@ Public Partial Class frmPredefinedDescriptions
                 End If
             Finally
                 If Not rs Is Nothing Then
-                    DirectCast(rs, IDisposable).Dispose()
+                    rs.Dispose()
                 End If
 
             End Try
@@ -83,7 +83,7 @@ Public Partial Class frmPredefinedDescriptions
                 End If
             Finally
                 If Not rs Is Nothing Then
-                    DirectCast(rs, IDisposable).Dispose()
+                    rs.Dispose()
                 End If
 
             End Try
@@ -153,7 +153,7 @@ Public Partial Class frmPredefinedDescriptions
             rs.Open()
         Finally
             If Not rs Is Nothing Then
-                DirectCast(rs, IDisposable).Dispose()
+                rs.Dispose()
             End If
 
         End Try

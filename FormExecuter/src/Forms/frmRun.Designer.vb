@@ -321,7 +321,6 @@ Partial Class frmRun
         CaptionWhoseID = ""
     End Function
     Public Function InsertWordInDB(ByVal PersianWord As String, ByVal EnglishWord As String) As Integer
-        Dim Id As Integer
         PersianWord = Trim(PersianWord)
         EnglishWord = Trim(EnglishWord)
         If Right(PersianWord, 1) = ":" Then PersianWord = Left(PersianWord, Len(PersianWord) - 1)
@@ -332,8 +331,7 @@ Partial Class frmRun
         If EnglishWord = "" Then EnglishWord = PersianWord
         If PersianWord = "" OrElse EnglishWord = "" Then Return 0
         Using rs As ADORecordSet = DataHub.rssqlCommand3
-            Id = DataHub.spInsertWordInDB(PersianWord, EnglishWord)
-            Return Id
+            Return DataHub.spInsertWordInDB(PersianWord, EnglishWord)
         End Using
     End Function
 #End Region

@@ -296,7 +296,7 @@ Partial Public Class frmRun
 
             ' Browser selectors are the reverse of input selectors. They are enabled only in View
             ' or None mode and are brought to the front so they sit above overlapping controls.
-            If CInt(DBVal([Property](selector.Tag, "IsBrowser"))) = 1 Then
+            If DBVal([Property](selector.Tag, "IsBrowser")) = 1 Then
                 selector.Enabled = (formMode = FormStatus.View) OrElse (formMode = FormStatus.None)
                 If selector.Enabled = True Then
                     selector.BringToFront()
@@ -329,7 +329,7 @@ Partial Public Class frmRun
         For iIndex = 0 To ppk.Count - 1
             picker = ppk.Item(iIndex)
             ' Browser pickers are always enabled, whatever the mode or lock state.
-            If CInt(DBVal([Property](picker.Tag, "IsBrowser"))) = 1 Then
+            If DBVal([Property](picker.Tag, "IsBrowser")) = 1 Then
                 picker.Enabled = True
             Else
                 picker.Enabled = ([Property](picker.Tag, "Enabled") <> DISABLED_CAPTION)
@@ -346,7 +346,7 @@ Partial Public Class frmRun
 
         For iIndex = 0 To BelrovioReport.Count - 1
             report = BelrovioReport.Item(iIndex)
-            If CInt(DBVal([Property](report.Tag.ToString, "IsBrowser"))) = 1 Then
+            If DBVal([Property](report.Tag.ToString, "IsBrowser")) = 1 Then
                 report.Enabled = True
             Else
                 If report.Enabled Then
@@ -355,7 +355,7 @@ Partial Public Class frmRun
         Next iIndex
         For iIndex = 0 To BelrovioReportX.Count - 1
             reportX = BelrovioReportX.Item(iIndex)
-            If CInt(DBVal([Property](reportX.Tag.ToString, "IsBrowser"))) = 1 Then
+            If DBVal([Property](reportX.Tag.ToString, "IsBrowser")) = 1 Then
                 reportX.Enabled = True
             Else
                 If reportX.Enabled Then

@@ -463,10 +463,10 @@ Partial Public Class frmRun
                         Me.lbl.Add(lbl)
                         xControl = lbl
                         index = Me.lbl.Count - 1
-                        CType(xControl, Control).Name = "lbl_" & index
-                        CType(xControl, Control).RightToLeft = System.Windows.Forms.RightToLeft.Yes
-                        CType(xControl, Control).AutoSize = True
-                        CType(xControl, Control).BackColor = Color.Transparent
+                        xControl.Name = "lbl_" & index
+                        xControl.RightToLeft = System.Windows.Forms.RightToLeft.Yes
+                        xControl.AutoSize = True
+                        xControl.BackColor = Color.Transparent
                         ' Labels get a full border only in design mode, so their bounds can be
                         ' seen while laying out; in run mode they have no border.
                         CType(xControl, DevComponents.DotNetBar.LabelX).BorderSide = IIf(mode = OperationModeEnum.op_Design, DevComponents.DotNetBar.eBorderSide.All, DevComponents.DotNetBar.eBorderSide.None)
@@ -487,26 +487,26 @@ Partial Public Class frmRun
                         If [Property]((rs.Fields("Propertystring").ToString & ""), "Multiline") = ENABLED_CAPTION Then
                             Me.txl.Add(txt)
                             index = Me.txl.Count - 1
-                            CType(xControl, Control).Name = "txl_" & index
-                            CType(xControl, Control).Location = New System.Drawing.Point(0, 0)
+                            xControl.Name = "txl_" & index
+                            xControl.Location = New System.Drawing.Point(0, 0)
                             CType(xControl, TextBoxBase).Multiline = True
                             DirectCast(xControl, System.Windows.Forms.TextBox).ScrollBars = ScrollBars.Vertical
 
                             'set default value
                             varDefaultValue = DefaultValue(rs.Fields("DefaultExpression").ToString & "", rs.Fields("Type").ToString & "").ToString
                             If Not varDefaultValue.ToString = "" Then
-                                CType(xControl, Control).Text = varDefaultValue.ToString()
+                                xControl.Text = varDefaultValue.ToString()
                             End If
                         Else
                             Me.txt.Add(txt)
                             index = Me.txt.Count - 1
-                            CType(xControl, Control).Name = "txt_" & index
-                            CType(xControl, Control).Location = New System.Drawing.Point(0, 0)
+                            xControl.Name = "txt_" & index
+                            xControl.Location = New System.Drawing.Point(0, 0)
 
                             'set default value
                             varDefaultValue = DefaultValue(rs.Fields("DefaultExpression").ToString & "", rs.Fields("Type").ToString & "").ToString
                             If Not varDefaultValue.ToString = "" Then
-                                CType(xControl, Control).Text = varDefaultValue.ToString()
+                                xControl.Text = varDefaultValue.ToString()
                             End If
                         End If
                         canVaryHeight = True
@@ -544,9 +544,9 @@ Partial Public Class frmRun
                         frame.Name = "shp_" & index
                         xControl = frame
                         IsCommand = True
-                        CType(xControl, Control).Visible = True
+                        xControl.Visible = True
                         ' SendToBack keeps the frame behind every control already on the form.
-                        CType(xControl, Control).SendToBack()
+                        xControl.SendToBack()
                         canVaryHeight = True
                         canVaryWidth = True
                     Case 1006
@@ -556,8 +556,8 @@ Partial Public Class frmRun
                         Me.chk.Add(chk)
                         xControl = chk
                         index = Me.chk.Count - 1
-                        CType(xControl, Control).Name = "chk_" & index
-                        CType(xControl, Control).BackColor = Color.Transparent
+                        xControl.Name = "chk_" & index
+                        xControl.BackColor = Color.Transparent
                         'set default value
                         varDefaultValue = DBVal(DefaultValue(rs.Fields("DefaultExpression").ToString & "", "int").ToString)
                         ' CBool of the default text: "0" gives False and any other number gives

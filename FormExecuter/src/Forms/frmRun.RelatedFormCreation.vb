@@ -382,8 +382,7 @@ BarcodePart:
     Private Sub txt_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
         Dim currentTxt As DevComponents.DotNetBar.Controls.TextBoxX = CType(sender, DevComponents.DotNetBar.Controls.TextBoxX)
         Dim KeyAscii As Char : KeyAscii = e.KeyChar
-        Dim isodac As Boolean : isodac = currentTxt.ReadOnly
-        If isodac = True Then Exit Sub
+        If currentTxt.ReadOnly Then Exit Sub
 
         'Check for active X , pre-defined description and other
 

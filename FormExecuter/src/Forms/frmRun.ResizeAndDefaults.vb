@@ -67,7 +67,7 @@ Partial Public Class frmRun
                 rs.Close()
             Finally
                 If rs IsNot Nothing Then
-                    DirectCast(rs, IDisposable).Dispose()
+                    rs.Dispose()
                 End If
             End Try
         End If
@@ -169,7 +169,7 @@ Partial Public Class frmRun
 
         Finally
             If rs IsNot Nothing Then
-                DirectCast(rs, IDisposable).Dispose()
+                rs.Dispose()
             End If
         End Try
         DefaultExpression = Replace(DefaultExpression, THIS_USER, If(Util.IsNumericDBType(inType), UserSession.ID.ToString(), "'" & UserSession.UserName & "'"))
@@ -193,7 +193,7 @@ Partial Public Class frmRun
             Return ""
         Finally
             If rs IsNot Nothing Then
-                DirectCast(rs, IDisposable).Dispose()
+                rs.Dispose()
             End If
         End Try
 
@@ -225,7 +225,7 @@ Partial Public Class frmRun
 
         Finally
             If rs IsNot Nothing Then
-                DirectCast(rs, IDisposable).Dispose()
+                rs.Dispose()
             End If
         End Try
         ParamterValueStr = Replace(ParamterValueStr, THIS_USER, If(Util.IsNumericDBType(inType), UserSession.ID.ToString(), "'" & UserSession.UserName & "'"))
@@ -287,7 +287,7 @@ Partial Public Class frmRun
                         rs.Close()
                     Finally
                         If rs IsNot Nothing Then
-                            DirectCast(rs, IDisposable).Dispose()
+                            rs.Dispose()
                         End If
                     End Try
 

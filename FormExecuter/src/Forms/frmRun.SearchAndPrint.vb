@@ -409,7 +409,7 @@ Namespace Forms
                 Dim rptType As String
                 Dim Printflag As Boolean
                 ' Returns False when no report is defined for this form.
-                If fr.getReport(CType(2307, Integer), CType(FormID, Integer), ReportFileName, ReportTitle, Printflag, rptType) = False Then Return False
+                If fr.getReport(2307, FormID, ReportFileName, ReportTitle, Printflag, rptType) = False Then Return False
 
                 Me.Cursor = Cursors.WaitCursor
 

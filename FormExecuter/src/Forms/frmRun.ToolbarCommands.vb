@@ -47,8 +47,8 @@ Partial Public Class frmRun
 
         '############################# Start evaluate ClickPredicate #############################
 
-        If CInt(DBVal([Property](btiX.Tag, "ClickPredicateID"))) <> -1 Then
-            ClickPredicateID = CInt(DBVal([Property](btiX.Tag, "ClickPredicateID")))
+        If DBVal([Property](btiX.Tag, "ClickPredicateID")) <> -1 Then
+            ClickPredicateID = DBVal([Property](btiX.Tag, "ClickPredicateID"))
             result = PredicateValue(ClickPredicateID, resultMsg)
             PS = Predicates(ClickPredicateID)
             PS.Result = result
@@ -100,7 +100,7 @@ Partial Public Class frmRun
                 End If
             Finally
                 If (rs IsNot Nothing) Then
-                    DirectCast(rs, IDisposable).Dispose()
+                    rs.Dispose()
                 End If
             End Try
         End If
@@ -207,7 +207,7 @@ Partial Public Class frmRun
                             End If
                         Finally
                             If (rs IsNot Nothing) Then
-                                DirectCast(rs, IDisposable).Dispose()
+                                rs.Dispose()
                             End If
                         End Try
 
@@ -498,7 +498,7 @@ Partial Public Class frmRun
                             End If
                         Finally
                             If (rs IsNot Nothing) Then
-                                DirectCast(rs, IDisposable).Dispose()
+                                rs.Dispose()
                             End If
                         End Try
                         If Confirm("پرسش", "آیا قصد بازگشت به حالت موقت دارید؟") = enumYesNo.Yes Then
@@ -721,7 +721,7 @@ Partial Public Class frmRun
 
             Finally
                 If (rs IsNot Nothing) Then
-                    DirectCast(rs, IDisposable).Dispose()
+                    rs.Dispose()
                 End If
             End Try
 
