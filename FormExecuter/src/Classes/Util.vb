@@ -619,11 +619,11 @@ Public Class Util
     End Enum
 
     ''' <summary>
-    ''' Any answer other than Yes maps to No. The returned 1 and 2 match the enumYesNo values.
+    ''' Any answer other than Yes maps to No.
     ''' </summary>
     Public Shared Function Confirm(ByVal title As String, ByVal Text As String) As enumYesNo
         Dim confirmation As DialogResult = MessageBox.Show(Text, title, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation)
-        Return IIf(confirmation = DialogResult.Yes, 1, 2)
+        Return IIf(confirmation = DialogResult.Yes, enumYesNo.Yes, enumYesNo.No)
     End Function
 
     ''' <summary>

@@ -244,7 +244,7 @@ Partial Class frmRun
     Public Shadows Function Confirm(ByVal title As String, ByVal text As String) As enumYesNo
         Dim Result As DialogResult
         Result = MessageBox.Show(text, title, MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
-        Return CType(IIf((Result = DialogResult.Yes), 1, 2), enumYesNo)
+        Return IIf(Result = DialogResult.Yes, enumYesNo.Yes, enumYesNo.No)
     End Function
     Public Shadows Function Val(ByVal stNum As String) As Integer
         If Trim(stNum) = "" Then Return 0

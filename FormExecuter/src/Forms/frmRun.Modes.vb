@@ -309,9 +309,9 @@ Partial Public Class frmRun
             If DBVal([Property](DirectCast(BelrovioReport(i), AxBelrovioReport.AxBelrovioReport1).Tag.ToString(), "IsBrowser")) <> 1 Then
                 If [Property](DirectCast(BelrovioReport(i), AxBelrovioReport.AxBelrovioReport1).Tag.ToString(), "ParameterValuestring") <> "" Then
                     If Code <> "" Then
-                        DirectCast(BelrovioReport(i), AxBelrovioReport.AxBelrovioReport1).OperationMode = 1
+                        DirectCast(BelrovioReport(i), AxBelrovioReport.AxBelrovioReport1).OperationMode = OperationModeEnum.op_Edit
                     Else
-                        DirectCast(BelrovioReport(i), AxBelrovioReport.AxBelrovioReport1).OperationMode = -1
+                        DirectCast(BelrovioReport(i), AxBelrovioReport.AxBelrovioReport1).OperationMode = OperationModeEnum.op_New
                     End If
                     Dim lngReportID As Integer = DBVal(GetParamterValueStr([Property](DirectCast(BelrovioReport(i), AxBelrovioReport.AxBelrovioReport1).Tag.ToString(), "ID"), "int"))
                     Dim strParamterValueString As String = Replace(GetParamterValueStr([Property](DirectCast(BelrovioReport(i), AxBelrovioReport.AxBelrovioReport1).Tag.ToString(), "ParameterValuestring"), "string"), ":", "&")
@@ -325,9 +325,9 @@ Partial Public Class frmRun
             If DBVal([Property](DirectCast(Me.BelrovioReportX(i), Global.BelrovioReportX.BelrovioReport1).Tag.ToString(), "IsBrowser")) <> 1 Then
                 If [Property](DirectCast(Me.BelrovioReportX(i), Global.BelrovioReportX.BelrovioReport1).Tag.ToString(), "ParameterValuestring") <> "" Then
                     If Code <> "" Then
-                        DirectCast(Me.BelrovioReportX(i), Global.BelrovioReportX.BelrovioReport1).OperationMode = 1
+                        DirectCast(Me.BelrovioReportX(i), Global.BelrovioReportX.BelrovioReport1).OperationMode = OperationModeEnum.op_Edit
                     Else
-                        DirectCast(Me.BelrovioReportX(i), Global.BelrovioReportX.BelrovioReport1).OperationMode = -1
+                        DirectCast(Me.BelrovioReportX(i), Global.BelrovioReportX.BelrovioReport1).OperationMode = OperationModeEnum.op_New
                     End If
 
                     Dim lngReportID As Integer = DBVal(GetParamterValueStr([Property](DirectCast(Me.BelrovioReportX(i), Global.BelrovioReportX.BelrovioReport1).Tag.ToString(), "ID"), "int"))

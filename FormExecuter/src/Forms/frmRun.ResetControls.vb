@@ -137,7 +137,7 @@ NextCtrl:
                     ' A report with no parameter string is not rerun.
                     If [Property](REPORT.Tag.ToString, "ParameterValuestring") = "" Then GoTo lblNextReport
                     ' A non-empty Code would select OperationMode 1.
-                    If Code <> "" Then REPORT.OperationMode = 1 Else REPORT.OperationMode = -1
+                    If Code <> "" Then REPORT.OperationMode = OperationModeEnum.op_Edit Else REPORT.OperationMode = OperationModeEnum.op_New
                     Dim lngId As Integer = DBVal(GetParamterValueStr([Property](REPORT.Tag.ToString, "ID"), "int"))
                     ' Every ":" becomes "&", so "a=1:b=2" is passed as "a=1&b=2".
                     Dim strCondition As String = Replace(GetParamterValueStr([Property](REPORT.Tag.ToString, "ParameterValuestring"), "string"), ":", "&")
@@ -156,7 +156,7 @@ lblNextReport:
                 REPORT = CType(BelrovioReportX.Item(i), BelrovioReportX.BelrovioReport1)
                 If DBVal([Property](REPORT.Tag.ToString, "IsBrowser")) <> 1 Then
                     If [Property](REPORT.Tag.ToString, "ParameterValuestring") = "" Then GoTo lblNextReportX
-                    If Code <> "" Then REPORT.OperationMode = 1 Else REPORT.OperationMode = -1
+                    If Code <> "" Then REPORT.OperationMode = OperationModeEnum.op_Edit Else REPORT.OperationMode = OperationModeEnum.op_New
                     Dim lngId As Integer = DBVal(GetParamterValueStr([Property](REPORT.Tag.ToString, "ID"), "int"))
                     Dim strCondition As String = Replace(GetParamterValueStr([Property](REPORT.Tag.ToString, "ParameterValuestring"), "string"), ":", "&")
                     Dim strInvokCondition As String = Replace(GetParamterValueStr([Property](REPORT.Tag.ToString, "InvokedValueString"), "string"), ":", "&")
@@ -191,7 +191,7 @@ CheckNext:
 
                 ' OperationMode is set before the IsBrowser test, so non-browser reports with a
                 ' parameter string are also changed.
-                If Code <> "" Then CType(BelrovioReport.Item(i), AxBelrovioReport.AxBelrovioReport1).OperationMode = 1 Else CType(BelrovioReport.Item(i), AxBelrovioReport.AxBelrovioReport1).OperationMode = -1
+                If Code <> "" Then CType(BelrovioReport.Item(i), AxBelrovioReport.AxBelrovioReport1).OperationMode = OperationModeEnum.op_Edit Else CType(BelrovioReport.Item(i), AxBelrovioReport.AxBelrovioReport1).OperationMode = OperationModeEnum.op_New
                 If DBVal([Property](CType(BelrovioReport.Item(i), AxBelrovioReport.AxBelrovioReport1).Tag.ToString, "IsBrowser")) <> 1 Then GoTo lblNextReport
 
                 Dim s As String
@@ -239,7 +239,7 @@ lblNextReport:
             For i = 0 To BelrovioReportX.Count - 1
                 If [Property](CType(BelrovioReportX.Item(i), BelrovioReportX.BelrovioReport1).Tag.ToString, "ParameterValuestring") = "" Then GoTo lblNextReportX
 
-                If Code <> "" Then CType(BelrovioReportX.Item(i), BelrovioReportX.BelrovioReport1).OperationMode = 1 Else CType(BelrovioReportX.Item(i), BelrovioReportX.BelrovioReport1).OperationMode = -1
+                If Code <> "" Then CType(BelrovioReportX.Item(i), BelrovioReportX.BelrovioReport1).OperationMode = OperationModeEnum.op_Edit Else CType(BelrovioReportX.Item(i), BelrovioReportX.BelrovioReport1).OperationMode = OperationModeEnum.op_New
                 If DBVal([Property](CType(BelrovioReportX.Item(i), BelrovioReportX.BelrovioReport1).Tag.ToString, "IsBrowser")) <> 1 Then GoTo lblNextReportX
 
                 Dim s As String
