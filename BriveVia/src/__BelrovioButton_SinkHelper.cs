@@ -44,11 +44,11 @@ namespace BriveVia
         /// The arguments are passed by reference, so a handler that changes them changes the values
         /// the control sees once the call returns.
         /// </summary>
-        public void MouseMove(ref short a, ref short b, ref float c, ref float d)
+        public void MouseMove(ref short button, ref short shift, ref float x, ref float y)
         {
             if (this.m_MouseMoveDelegate != null)
             {
-                this.m_MouseMoveDelegate(ref a, ref b, ref c, ref d);
+                this.m_MouseMoveDelegate(ref button, ref shift, ref x, ref y);
             }
         }
     }

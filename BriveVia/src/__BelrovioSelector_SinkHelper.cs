@@ -17,30 +17,30 @@ namespace BriveVia
 		/// The key value is passed by ref so a handler's change to it goes back to the control.
 		/// With no handler attached, the event is ignored and the value stays as sent.
 		/// </summary>
-		public void KeyPress(ref short a)
+		public void KeyPress(ref short keyAscii)
 		{
 			if (m_KeyPressDelegate != null)
 			{
-				m_KeyPressDelegate(ref a);
+				m_KeyPressDelegate(ref keyAscii);
 				return;
 			}
 		}
 		/// <summary>
 		/// Both values are by ref, so a handler can change them for the control.
 		/// </summary>
-		public void KeyUp(ref short a, ref short b)
+		public void KeyUp(ref short keyCode, ref short shift)
 		{
 			if (m_KeyUpDelegate != null)
 			{
-				m_KeyUpDelegate(ref a, ref b);
+				m_KeyUpDelegate(ref keyCode, ref shift);
 				return;
 			}
 		}
-		public void KeyDown(ref short a, ref short b)
+		public void KeyDown(ref short keyCode, ref short shift)
 		{
 			if (m_KeyDownDelegate != null)
 			{
-				m_KeyDownDelegate(ref a, ref b);
+				m_KeyDownDelegate(ref keyCode, ref shift);
 				return;
 			}
 		}

@@ -25,19 +25,19 @@ namespace BriveVia
 				return;
 			}
 		}
-		public void KeyDown(ref short a, ref short b)
+		public void KeyDown(ref short keyCode, ref short shift)
 		{
 			if (m_KeyDownDelegate != null)
 			{
-				m_KeyDownDelegate(ref a, ref b);
+				m_KeyDownDelegate(ref keyCode, ref shift);
 				return;
 			}
 		}
-		public void KeyPress(ref short a)
+		public void KeyPress(ref short keyAscii)
 		{
 			if (m_KeyPressDelegate != null)
 			{
-				m_KeyPressDelegate(ref a);
+				m_KeyPressDelegate(ref keyAscii);
 				return;
 			}
 		}

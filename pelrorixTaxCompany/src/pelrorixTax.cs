@@ -157,22 +157,22 @@ namespace pelrorixTaxCompany
         public __pelrorixTax_ShowRelationshipsEventHandler m_ShowRelationshipsDelegate;
         public int m_dwCookie;
 
-        public void CreateNewRelationship(int a, int b)
+        public void CreateNewRelationship(int FormTypeID, int FormID)
         {
             // A null delegate means nobody subscribed to this event, so the call from the
             // component is ignored rather than throwing.
             if (this.m_CreateNewRelationshipDelegate != null)
             {
-                this.m_CreateNewRelationshipDelegate(a, b);
+                this.m_CreateNewRelationshipDelegate(FormTypeID, FormID);
                 return;
             }
         }
 
-        public void ShowRelationships(int a, int b)
+        public void ShowRelationships(int FormTypeID, int FormID)
         {
             if (this.m_ShowRelationshipsDelegate != null)
             {
-                this.m_ShowRelationshipsDelegate(a, b);
+                this.m_ShowRelationshipsDelegate(FormTypeID, FormID);
                 return;
             }
         }
