@@ -35,7 +35,7 @@ namespace AxBriveVia
 
             // If the event was handled by the client, get the result
             // back from the client and pass it back out to the control
-            index = (int)e.index;
+            index = e.index;
         }
     }
 }

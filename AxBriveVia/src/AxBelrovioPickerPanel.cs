@@ -633,20 +633,20 @@ public virtual System.Object SetNull ()
     {
         throw new AxHost.InvalidActiveXStateException("SetNull", AxHost.ActiveXInvokeKind.MethodInvoke);
     }
-    System.Object ret = (System.Object)this.ocx.SetNull();
+    System.Object ret = this.ocx.SetNull();
     return ret;
 }
 /// <summary>
-/// iD is passed by reference, so any value the control writes into it reaches the caller's variable
+/// ID is passed by reference, so any value the control writes into it reaches the caller's variable
 /// after the call.
 /// </summary>
-public virtual System.Object SetCustomID (ref  int iD)
+public virtual System.Object SetCustomID (ref  int ID)
 {
     if ((ocx == null))
     {
         throw new AxHost.InvalidActiveXStateException("SetCustomID", AxHost.ActiveXInvokeKind.MethodInvoke);
     }
-    System.Object ret = (System.Object)this.ocx.SetCustomID(ref iD);
+    System.Object ret = this.ocx.SetCustomID(ref ID);
     return ret;
 }
 /// <summary>

@@ -23,7 +23,7 @@ namespace BriveVia
             IConnectionPoint tmp1 = null;
             Guid tmp = new Guid(new byte[] { 189, 139, 102, 89, 139, 207, 96, 68, 179, 40, 5, 171, 178, 226, 91, 223 });
             m_ConnectionPointContainer.FindConnectionPoint(ref tmp, out tmp1);
-            m_ConnectionPoint = ((IConnectionPoint)(tmp1));
+            m_ConnectionPoint = tmp1;
             m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 

@@ -19,7 +19,7 @@ namespace BriveVia
             IConnectionPoint TempConnectionPoint = null;
             Guid _uuid = new Guid("{f4c1849b-4883-4900-abb0-309de33736ae}");
             m_ConnectionPointContainer.FindConnectionPoint(ref _uuid, out TempConnectionPoint);
-            m_ConnectionPoint = (IConnectionPoint) TempConnectionPoint;
+            m_ConnectionPoint = TempConnectionPoint;
             m_aEventSinkHelpers = new ArrayList();
         }
 

@@ -31,7 +31,7 @@ namespace BriveVia
             IConnectionPoint TempConnectionPoint = null;
             Guid _uuid = new Guid("{764bf79c-909e-4fd5-b57b-d88037a185c5}");
             m_ConnectionPointContainer.FindConnectionPoint(ref _uuid, out TempConnectionPoint);
-            m_ConnectionPoint = (IConnectionPoint) TempConnectionPoint;
+            m_ConnectionPoint = TempConnectionPoint;
             m_aEventSinkHelpers = new ArrayList();
         }
 

@@ -33,7 +33,7 @@ namespace BriveVia
             // The connection point is picked by the event interface id; a container that does not
             // expose that interface makes this call fail.
             m_ConnectionPointContainer.FindConnectionPoint(ref _uuid, out TempConnectionPoint);
-            m_ConnectionPoint = (IConnectionPoint) TempConnectionPoint;
+            m_ConnectionPoint = TempConnectionPoint;
             m_aEventSinkHelpers = new ArrayList();
         }
 

@@ -30,7 +30,7 @@ namespace BriveVia
             // Throws a COMException if the control has no connection point for this event
             // interface.
             m_ConnectionPointContainer.FindConnectionPoint(ref tmp, out tmp1);
-            m_ConnectionPoint = ((IConnectionPoint)(tmp1));
+            m_ConnectionPoint = tmp1;
             m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 

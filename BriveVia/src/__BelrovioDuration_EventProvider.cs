@@ -35,7 +35,7 @@ namespace BriveVia
             // Fails with a COMException if the control has no connection point for this event
             // interface. In that case the fields are left unset.
             m_ConnectionPointContainer.FindConnectionPoint(ref tmp, out tmp1);
-            m_ConnectionPoint = ((IConnectionPoint)(tmp1));
+            m_ConnectionPoint = tmp1;
             m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 

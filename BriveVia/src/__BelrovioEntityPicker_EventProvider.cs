@@ -31,7 +31,7 @@ namespace BriveVia
             Guid tmpIID = new Guid(new byte[] { 0x1b, 0x3a, 0xc3, 0x9d, 0x9d, 0x30, 0x9c, 0x41, 0x91, 0x4d, 0xb6, 0x7d, 0x1e, 0x53,
                 0x86, 0xd9 });
             m_ConnectionPointContainer.FindConnectionPoint(ref tmpIID, out tmpConnectionPoint);
-            m_ConnectionPoint = (IConnectionPoint)tmpConnectionPoint;
+            m_ConnectionPoint = tmpConnectionPoint;
             m_aEventSinkHelpers = new ArrayList();
         }
 

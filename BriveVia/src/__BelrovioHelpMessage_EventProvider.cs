@@ -18,7 +18,7 @@ namespace BriveVia {
 
             // Interface ID of the help message event interface handed to FindConnectionPoint. An
             // ID the control does not expose makes the lookup fail.
-            Guid IID_2Belrovio_HelpMessage_Event = new Guid(new byte[] { 
+            Guid tmpIID = new Guid(new byte[] { 
                                                                         126, 
                                                                         212, 
                                                                         126, 
@@ -35,7 +35,7 @@ namespace BriveVia {
                                                                         238, 
                                                                         245, 
                                                                         18});
-            m_ConnectionPointContainer.FindConnectionPoint(ref IID_2Belrovio_HelpMessage_Event, out pPoint);
+            m_ConnectionPointContainer.FindConnectionPoint(ref tmpIID, out pPoint);
             m_ConnectionPoint = pPoint;
             // The list is created along with the connection point, so no helper from an earlier
             // connection survives.

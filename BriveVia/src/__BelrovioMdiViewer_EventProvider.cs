@@ -19,7 +19,7 @@ namespace BriveVia
             IConnectionPoint TempConnectionPoint = null;
             Guid _uuid = new Guid("{333ac5ab-9e4e-4bf8-addf-6dd2ea939c87}");
             m_ConnectionPointContainer.FindConnectionPoint(ref _uuid, out TempConnectionPoint);
-            m_ConnectionPoint = (IConnectionPoint) TempConnectionPoint;
+            m_ConnectionPoint = TempConnectionPoint;
             m_aEventSinkHelpers = new ArrayList();
         }
 

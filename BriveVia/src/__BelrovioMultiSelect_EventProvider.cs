@@ -18,7 +18,7 @@ namespace BriveVia {
 
             // Interface ID of the multi-select event interface handed to FindConnectionPoint. An
             // ID the control does not expose makes the lookup fail.
-            Guid IID_2Belrovio_MultiSelect_Event = new Guid(new byte[] { 
+            Guid tmpIID = new Guid(new byte[] { 
                                                                         7, 
                                                                         51, 
                                                                         221, 
@@ -35,7 +35,7 @@ namespace BriveVia {
                                                                         221, 
                                                                         214, 
                                                                         115});
-            m_ConnectionPointContainer.FindConnectionPoint(ref IID_2Belrovio_MultiSelect_Event, out pPoint);
+            m_ConnectionPointContainer.FindConnectionPoint(ref tmpIID, out pPoint);
             m_ConnectionPoint = pPoint;
             // The list is created along with the connection point, so no helper from an earlier
             // connection survives.

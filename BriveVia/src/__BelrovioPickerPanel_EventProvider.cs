@@ -28,7 +28,7 @@ namespace BriveVia
             IConnectionPoint tmpConnectionPoint = null;
             Guid tmpIID = new Guid(new byte[] { 0xc9, 0x54, 0xcb, 0x4b, 0xcd, 0x3c, 0x8, 0x4b, 0x93, 0x1e, 0xcb, 0xb1, 0x9, 0xfa, 0x66, 0x2a });
             m_ConnectionPointContainer.FindConnectionPoint(ref tmpIID, out tmpConnectionPoint);
-            m_ConnectionPoint = (IConnectionPoint)tmpConnectionPoint;
+            m_ConnectionPoint = tmpConnectionPoint;
             m_aEventSinkHelpers = new ArrayList();
         }
 

@@ -17,7 +17,7 @@ namespace BriveVia {
 
             // Interface ID of the search box event interface. FindConnectionPoint fails for an ID
             // the control does not expose.
-            Guid IID_2Belrovio_SearchTextBox_Event = new Guid(new byte[] { 
+            Guid tmpIID = new Guid(new byte[] { 
                                                                           255, 
                                                                           75, 
                                                                           220, 
@@ -34,7 +34,7 @@ namespace BriveVia {
                                                                           167, 
                                                                           137, 
                                                                           11});
-            m_ConnectionPointContainer.FindConnectionPoint(ref IID_2Belrovio_SearchTextBox_Event, out pPoint);
+            m_ConnectionPointContainer.FindConnectionPoint(ref tmpIID, out pPoint);
             m_ConnectionPoint = pPoint;
             m_aEventSinkHelpers = new ArrayList();
         }

@@ -22,7 +22,7 @@ namespace BriveVia {
 
             // Interface ID of the time entry event interface passed to FindConnectionPoint. An ID
             // the control does not expose makes the lookup fail.
-            Guid IID_2Belrovio_Time_Event = new Guid(new byte[] { 
+            Guid tmpIID = new Guid(new byte[] { 
                                                                  117, 
                                                                  84, 
                                                                  127, 
@@ -39,7 +39,7 @@ namespace BriveVia {
                                                                  3, 
                                                                  225, 
                                                                  25});
-            m_ConnectionPointContainer.FindConnectionPoint(ref IID_2Belrovio_Time_Event, out pPoint);
+            m_ConnectionPointContainer.FindConnectionPoint(ref tmpIID, out pPoint);
             m_ConnectionPoint = pPoint;
             // The remove methods treat a non-null list as the sign that a connection point is
             // held.

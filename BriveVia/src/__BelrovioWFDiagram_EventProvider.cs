@@ -20,7 +20,7 @@ namespace BriveVia
             IConnectionPoint tmp1 = null;
             Guid tmp = new Guid(new byte[] { 48, 127, 199, 22, 73, 91, 172, 74, 174, 200, 42, 51, 207, 61, 130, 220 });
             m_ConnectionPointContainer.FindConnectionPoint(ref tmp, out tmp1);
-            m_ConnectionPoint = ((IConnectionPoint)(tmp1));
+            m_ConnectionPoint = tmp1;
             m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
