@@ -5,7 +5,7 @@ namespace BriveVia {
     /// in BelrovioAccountPicker___v2 and BelrovioAccountPicker___v1, with only the GUID differing.
     /// A cast to this type throws InvalidCastException when the object lacks this interface.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.GuidAttribute("0D06777F-319C-4D4D-80C2-30DA5A081773")]
     [System.Runtime.InteropServices.ComImportAttribute()]
     public interface BelrovioAccountPicker___v0 {

@@ -5,7 +5,7 @@ namespace BriveVia {
     /// BelrovioAccountPicker___v2 and BelrovioAccountPicker___v0, and only the GUID sets it apart.
     /// If the object does not answer to this GUID, a cast to this type throws InvalidCastException.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.GuidAttribute("374FB32E-26E9-47FA-9E24-9FB6F5137A1C")]
     [System.Runtime.InteropServices.ComImportAttribute()]
     public interface BelrovioAccountPicker___v1 {

@@ -6,7 +6,7 @@ namespace BriveVia {
     /// Casting a control object to this type throws InvalidCastException if the object does not
     /// support this GUID.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(16)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.GuidAttribute("33FE587E-A4E9-43A6-8DC6-13BE6E04D0A5")]
     [System.Runtime.InteropServices.ComImportAttribute()]
     public interface BelrovioAccountPicker___v2 {

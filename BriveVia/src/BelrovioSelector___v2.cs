@@ -5,11 +5,10 @@ namespace BriveVia
     using System.Runtime.InteropServices;
 
     /// <summary>
-    /// Dispatch-only interface (TypeLibType 0x10 is FDispatchable), so calls are routed by DispId
-    /// rather than vtable slot. Member order can change freely, but every DispId must match the
-    /// control's type library.
+    /// Hidden interface. With no InterfaceType it is bound as dual, so member order fixes the vtable
+    /// slots, and every DispId must match the control's type library.
     /// </summary>
-    [ComImport, Guid("E1CE9D84-B834-42DB-A767-891908A6D188"), TypeLibType((short) 0x10)]
+    [ComImport, Guid("E1CE9D84-B834-42DB-A767-891908A6D188"), TypeLibType(TypeLibTypeFlags.FHidden)]
     public interface BelrovioSelector___v2
     {
         /// <summary>

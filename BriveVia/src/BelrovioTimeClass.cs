@@ -8,7 +8,7 @@ namespace BriveVia
     /// Coclass wrapper. ComSourceInterfaces names the event interface with a double-null terminated
     /// list, which the runtime parses to hook events.
     /// </summary>
-    [ComImport, ClassInterface(ClassInterfaceType.None), Guid("51D19803-6AF7-483A-9B36-3DFF90AB0FAC"), TypeLibType((short) 0x20), ComSourceInterfaces("BriveVia.__BelrovioTime\0\0")]
+    [ComImport, ClassInterface(ClassInterfaceType.None), Guid("51D19803-6AF7-483A-9B36-3DFF90AB0FAC"), TypeLibType(TypeLibTypeFlags.FControl), ComSourceInterfaces("BriveVia.__BelrovioTime\0\0")]
     public class BelrovioTimeClass : _BelrovioTime, BelrovioTime, __BelrovioTime_Event
     {
         [DispId(0x68030004)]

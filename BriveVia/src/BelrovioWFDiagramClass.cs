@@ -8,7 +8,7 @@ namespace BriveVia
     /// Coclass wrapper. The events arrive through __BelrovioWFDiagram, named in
     /// ComSourceInterfaces.
     /// </summary>
-    [ComImport, ComSourceInterfaces("BriveVia.__BelrovioWFDiagram\0\0"), ClassInterface(ClassInterfaceType.None), Guid("EB49FE66-2D7E-4A26-96E5-37A8C84F843F"), TypeLibType((short) 0x20)]
+    [ComImport, ComSourceInterfaces("BriveVia.__BelrovioWFDiagram\0\0"), ClassInterface(ClassInterfaceType.None), Guid("EB49FE66-2D7E-4A26-96E5-37A8C84F843F"), TypeLibType(TypeLibTypeFlags.FControl)]
     public class BelrovioWFDiagramClass : _BelrovioWFDiagram, BelrovioWFDiagram, __BelrovioWFDiagram_Event
     {
         /// <summary>

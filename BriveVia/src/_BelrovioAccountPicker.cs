@@ -5,10 +5,10 @@ namespace BriveVia
     using System.Runtime.InteropServices;
 
     /// <summary>
-    /// TypeLibType 0x10d0 marks a hidden, dual, dispatchable interface, so both the vtable order
+    /// A hidden, dual, dispatchable interface, so both the vtable order
     /// and the DispIds must match the type library.
     /// </summary>
-    [ComImport, Guid("0B2BE0D7-34F5-4EDB-B458-2C90A15FFC1F"), TypeLibType((short) 0x10d0)]
+    [ComImport, Guid("0B2BE0D7-34F5-4EDB-B458-2C90A15FFC1F"), TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     public interface _BelrovioAccountPicker
     {
         [DispId(0x68030009)]

@@ -7,7 +7,7 @@ namespace BriveVia
     /// <summary>
     /// Dual interface: member order here is the vtable layout.
     /// </summary>
-    [ComImport, Guid("8A21094F-F418-45C7-8150-9E34F3E363E5"), TypeLibType((short) 0x10d0)]
+    [ComImport, Guid("8A21094F-F418-45C7-8150-9E34F3E363E5"), TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     public interface _BelrovioBody
     {
         /// <summary>

@@ -7,7 +7,7 @@ namespace BriveVia
     /// <summary>
     /// Dual interface. Adding or reordering members shifts the vtable slots.
     /// </summary>
-    [Guid("20FB79B0-3BCC-4717-B092-9FA65EBBAB53"), ComImport, TypeLibType((short) 0x10d0)]
+    [Guid("20FB79B0-3BCC-4717-B092-9FA65EBBAB53"), ComImport, TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     public interface _BelrovioCurrency
     {
         [DispId(0x68030009)]

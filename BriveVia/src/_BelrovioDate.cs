@@ -8,7 +8,7 @@ namespace BriveVia
     /// Dual interface. Keep the member order as declared, because the DispIds are not contiguous
     /// (0x1b, then 0x1e onward, then 0x32).
     /// </summary>
-    [ComImport, TypeLibType((short) 0x10d0), Guid("9DF1E5B5-C5E5-4305-9F2B-5D3FC69AB679")]
+    [ComImport, TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable), Guid("9DF1E5B5-C5E5-4305-9F2B-5D3FC69AB679")]
     public interface _BelrovioDate
     {
         /// <summary>

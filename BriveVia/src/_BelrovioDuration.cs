@@ -7,7 +7,7 @@ namespace BriveVia
     /// <summary>
     /// Dual interface. Member order is the vtable order and must follow the type library.
     /// </summary>
-    [ComImport, TypeLibType((short) 0x10d0), Guid("874FD33C-A4BC-4E3F-8753-D1AA6FC75400")]
+    [ComImport, TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable), Guid("874FD33C-A4BC-4E3F-8753-D1AA6FC75400")]
     public interface _BelrovioDuration
     {
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x60030016)]

@@ -8,7 +8,7 @@ namespace BriveVia
     /// Single-member dual interface. Its one DispId, 0x6003001b, must match the control's type
     /// library.
     /// </summary>
-    [TypeLibType((short) 0x10d0), Guid("BF30F591-6F6A-4325-A5C3-9109ECADF382"), ComImport]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable), Guid("BF30F591-6F6A-4325-A5C3-9109ECADF382"), ComImport]
     public interface _BelrovioEntityPicker
     {
         [DispId(0x68030002)]

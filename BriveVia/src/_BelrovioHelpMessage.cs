@@ -7,7 +7,7 @@ namespace BriveVia
     /// <summary>
     /// Dual interface with a single method at DispId 0x60030004.
     /// </summary>
-    [Guid("F09A42C9-3549-402C-B5C1-6D9C2C76936D"), TypeLibType((short) 0x10d0), ComImport]
+    [Guid("F09A42C9-3549-402C-B5C1-6D9C2C76936D"), TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable), ComImport]
     public interface _BelrovioHelpMessage
     {
         [DispId(0x68030002)]

@@ -7,7 +7,7 @@ namespace BriveVia
     /// <summary>
     /// Dual interface. Its DispIds jump from 0x08 to 0x0e, so don't renumber them into sequence.
     /// </summary>
-    [Guid("2AA37080-4616-444E-9F95-940F50AA2B6E"), TypeLibType((short) 0x10d0), ComImport]
+    [Guid("2AA37080-4616-444E-9F95-940F50AA2B6E"), TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable), ComImport]
     public interface _BelrovioMultiSelect
     {
         [DispId(0x68030007)]

@@ -9,7 +9,7 @@ namespace comOrganization
     /// </summary>
     [ComVisible(false)]
     [ComEventInterface(typeof(__comOrganization1), typeof(__comOrganization1_EventProvider))]
-    [TypeLibType(16)]
+    [TypeLibType(TypeLibTypeFlags.FHidden)]
     public interface __comOrganization1_Event
     {
     }

@@ -6,10 +6,7 @@ using System.Threading;
 
 namespace comOrganization
 {
-    /// <summary>
-    /// 4240 is FDispatchable | FNonExtensible | FHidden.
-    /// </summary>
-    [TypeLibType(4240)]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [Guid("2BCC4820-31F0-4D6F-8A5D-C8E106474B6E")]
     [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     [ComImport]
@@ -250,11 +247,11 @@ namespace comOrganization
     }
 
     /// <summary>
-    /// 4304 adds FDual to the flags of the event interface. With no InterfaceType given, the
+    /// FDual is added to the flags of the event interface. With no InterfaceType given, the
     /// interface is bound as dual, so member order fixes the vtable slots. Reordering members calls
     /// the wrong method.
     /// </summary>
-    [TypeLibType(4304)]
+    [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     [Guid("D7DA1427-34EB-4C55-9D47-ABB4F9A793A4")]
     [ComImport]
     public interface _comOrganization1
@@ -386,10 +383,10 @@ namespace comOrganization
     }
 
     /// <summary>
-    /// Hidden interface (flag 16), bound as dual by default. Member order fixes the vtable slots
+    /// Hidden interface, bound as dual by default. Member order fixes the vtable slots
     /// here too, so properties and methods must stay in this order.
     /// </summary>
-    [TypeLibType(16)]
+    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [Guid("F54D280D-2247-414E-8C5F-9E584F9E8439")]
     [ComImport]
     public interface comOrganization1___v0
@@ -523,7 +520,7 @@ namespace comOrganization
     /// <summary>
     /// Same members, ids and order as comOrganization1___v0, under a different interface id.
     /// </summary>
-    [TypeLibType(16)]
+    [TypeLibType(TypeLibTypeFlags.FHidden)]
     [Guid("3854D138-0D9C-462A-8D95-F84128FF04F7")]
     [ComImport]
     public interface comOrganization1___v1
@@ -651,11 +648,11 @@ namespace comOrganization
     }
 
     /// <summary>
-    /// 32 is FControl. The source-interface string ends in two null characters, the list terminator
+    /// The source-interface string ends in two null characters, the list terminator
     /// ComSourceInterfaces expects.
     /// </summary>
     [Guid("B03CAC1D-CC3A-45F5-962F-6A2B36B294AD")]
-    [TypeLibType(32)]
+    [TypeLibType(TypeLibTypeFlags.FControl)]
     [ComSourceInterfaces("comOrganization.__comOrganization1\0\0")]
     [ClassInterface(ClassInterfaceType.None)]
     [ComImport]

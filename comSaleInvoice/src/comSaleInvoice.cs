@@ -11,7 +11,7 @@ namespace comSaleInvoice
     /// declaration order, with each property get and set taking its own slot. Reordering, adding or
     /// removing a member shifts every later slot, so calls land on the wrong method.
     /// </summary>
-    [ComImport, Guid("8C2B4C6F-F42D-4420-814A-937B3E175B6E"), TypeLibType((short) 0x10)]
+    [ComImport, Guid("8C2B4C6F-F42D-4420-814A-937B3E175B6E"), TypeLibType(TypeLibTypeFlags.FHidden)]
     public interface comSaleInvoice1___v0
     {
         /// <summary>
@@ -122,7 +122,7 @@ namespace comSaleInvoice
     /// Casting a COM object to this type succeeds only if its QueryInterface accepts this IID. The
     /// slot-order rule applies here too.
     /// </summary>
-    [ComImport, Guid("461C038C-13D1-4211-8D0D-A2DCEDCB5B87"), TypeLibType((short) 0x10)]
+    [ComImport, Guid("461C038C-13D1-4211-8D0D-A2DCEDCB5B87"), TypeLibType(TypeLibTypeFlags.FHidden)]
     public interface comSaleInvoice1___v1
     {
         [DispId(0x68030009)]
@@ -192,7 +192,7 @@ namespace comSaleInvoice
     /// This interface also has the same members and DispIds under its own IID. The cast succeeds
     /// only if the object answers this IID, and member order must stay as declared.
     /// </summary>
-    [ComImport, TypeLibType((short) 0x10), Guid("8BABD6DA-CB39-49E4-B986-25E4F4037943")]
+    [ComImport, TypeLibType(TypeLibTypeFlags.FHidden), Guid("8BABD6DA-CB39-49E4-B986-25E4F4037943")]
     public interface comSaleInvoice1___v2
     {
         [DispId(0x68030009)]

@@ -3,10 +3,10 @@ namespace comSaleInvoice
     using System.Runtime.InteropServices;
 
     /// <summary>
-    /// TypeLibType 0x10 marks the interface hidden. The Guid is the interface's COM identity, so
+    /// The Guid is the interface's COM identity, so
     /// changing it breaks binding to the component.
     /// </summary>
-    [ComImport, Guid("94EEAD9B-DBA0-454C-9E86-DE81C71E5D99"), TypeLibType((short) 0x10)]
+    [ComImport, Guid("94EEAD9B-DBA0-454C-9E86-DE81C71E5D99"), TypeLibType(TypeLibTypeFlags.FHidden)]
     public interface comSaleInvoice1___v3
     {
         // Methods

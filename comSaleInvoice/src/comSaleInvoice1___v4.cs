@@ -6,7 +6,7 @@ namespace comSaleInvoice
     /// The DispIds below match the other interface one for one. Only the Guid differs, so each
     /// interface binds to its own COM identity.
     /// </summary>
-    [ComImport, TypeLibType((short) 0x10), Guid("EB30D51E-02DA-4651-B416-D88FA4E7698C")]
+    [ComImport, TypeLibType(TypeLibTypeFlags.FHidden), Guid("EB30D51E-02DA-4651-B416-D88FA4E7698C")]
     public interface comSaleInvoice1___v4
     {
         // Methods

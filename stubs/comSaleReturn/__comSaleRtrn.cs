@@ -10,7 +10,7 @@ namespace comSaleReturn
     /// implements it. The Guid is a PLACEHOLDER of this stand-in: the real IID of __comSaleRtrn is
     /// unknown, and so are the event DispIds, so none are set here.
     /// </summary>
-    [ComImport, Guid("AD25067C-0169-48B3-9AA0-1C3919CA0E75"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), TypeLibType((short) 4240)]
+    [ComImport, Guid("AD25067C-0169-48B3-9AA0-1C3919CA0E75"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     public interface __comSaleRtrn
     {
         void CreateNewRelationship([In] int FormTypeID, [In] int FormID);

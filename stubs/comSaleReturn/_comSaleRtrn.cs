@@ -9,7 +9,7 @@ namespace comSaleReturn
     /// Class interface of the control, as AxcomSaleRtrn casts GetOcx() to it. The Guid is a
     /// PLACEHOLDER of this stand-in: the real IID of _comSaleRtrn is unknown.
     /// </summary>
-    [ComImport, Guid("5DDCF384-AE83-4D3C-891A-7917D037ADCB"), TypeLibType((short) 4304)]
+    [ComImport, Guid("5DDCF384-AE83-4D3C-891A-7917D037ADCB"), TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable)]
     public interface _comSaleRtrn
     {
         // Methods. AxcomSaleRtrn.cs gives no DispIds for them, so none are set here.
