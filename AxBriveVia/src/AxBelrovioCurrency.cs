@@ -197,18 +197,15 @@ namespace AxBriveVia {
 		/// </summary>
 		public virtual object SetNull() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("SetNull", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			object returnValue =ocx.SetNull();
-			return returnValue;
+			return ocx.SetNull();
 		}
 		public virtual bool IsNull() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("IsNull", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			bool returnValue =ocx.IsNull();
-			return returnValue;
+			return ocx.IsNull();
 		}
 		public virtual string getText() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("getText", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			string returnValue =ocx.getText();
-			return returnValue;
+			return ocx.getText();
 		}
 		protected override void CreateSink() {
 			try  { 

@@ -235,8 +235,7 @@ namespace AxBriveVia {
 		/// </summary>
 		public virtual bool IsValidFarsiDate(ref string strFarsiDate) {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("IsValidFarsiDate", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			bool returnValue =ocx.IsValidFarsiDate(ref strFarsiDate);
-			return returnValue;
+			return ocx.IsValidFarsiDate(ref strFarsiDate);
 		}
 		public virtual void SetNull() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("SetNull", AxHost.ActiveXInvokeKind.MethodInvoke); }
@@ -244,23 +243,19 @@ namespace AxBriveVia {
 		}
 		public virtual bool IsNull() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("IsNull", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			bool returnValue =ocx.IsNull();
-			return returnValue;
+			return ocx.IsNull();
 		}
 		public virtual short MaxYear() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("MaxYear", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			short returnValue =ocx.MaxYear();
-			return returnValue;
+			return ocx.MaxYear();
 		}
 		public virtual short MinYear() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("MinYear", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			short returnValue =ocx.MinYear();
-			return returnValue;
+			return ocx.MinYear();
 		}
 		public virtual string DayOfWeek() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("DayOfWeek", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			string returnValue =ocx.DayOfWeek();
-			return returnValue;
+			return ocx.DayOfWeek();
 		}
 		public virtual void SetOnlyYear(string yearSt) {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("SetOnlyYear", AxHost.ActiveXInvokeKind.MethodInvoke); }

@@ -53,13 +53,11 @@ namespace AxBriveVia {
 		/// </summary>
 		public virtual System.DateTime GetDuration() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("GetDuration", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			System.DateTime returnValue =ocx.GetDuration();
-			return returnValue;
+			return ocx.GetDuration();
 		}
 		public virtual short GetDurationValue() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("GetDurationValue", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			short returnValue =ocx.GetDurationValue();
-			return returnValue;
+			return ocx.GetDurationValue();
 		}
 		/// <summary>
 		/// The control receives durationValue by reference and may change it. The caller sees the
@@ -67,8 +65,7 @@ namespace AxBriveVia {
 		/// </summary>
 		public virtual bool SetDurationValue(ref short durationValue) {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("SetDurationValue", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			bool returnValue =ocx.SetDurationValue(ref durationValue);
-			return returnValue;
+			return ocx.SetDurationValue(ref durationValue);
 		}
 		public virtual void SetNull() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("SetNull", AxHost.ActiveXInvokeKind.MethodInvoke); }
@@ -76,8 +73,7 @@ namespace AxBriveVia {
 		}
 		public virtual bool IsNull() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("IsNull", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			bool returnValue =ocx.IsNull();
-			return returnValue;
+			return ocx.IsNull();
 		}
 		protected override void CreateSink() {
 			try  { 

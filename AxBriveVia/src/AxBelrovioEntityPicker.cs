@@ -87,8 +87,7 @@ namespace AxBriveVia {
 		/// </summary>
 		public virtual object SetNull() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("SetNull", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			object returnValue =ocx.SetNull();
-			return returnValue;
+			return ocx.SetNull();
 		}
 		protected override void CreateSink() {
 			try  { 

@@ -65,8 +65,7 @@ namespace AxBriveVia {
 		/// </summary>
 		public virtual object Display() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("Display", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			object returnValue =ocx.Display();
-			return returnValue;
+			return ocx.Display();
 		}
 		protected override void CreateSink() {
 			try  { 

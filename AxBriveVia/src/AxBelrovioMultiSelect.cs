@@ -224,8 +224,7 @@ namespace AxBriveVia
             {
                 throw new AxHost.InvalidActiveXStateException("AddID", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            bool addIDRet = this.ocx.AddID(ref inID);
-            return addIDRet;
+            return this.ocx.AddID(ref inID);
         }
 
         /// <summary>
@@ -238,8 +237,7 @@ namespace AxBriveVia
             {
                 throw new AxHost.InvalidActiveXStateException("IsFull", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            bool isFullRet = this.ocx.IsFull();
-            return isFullRet;
+            return this.ocx.IsFull();
         }
 
         /// <summary>
@@ -252,8 +250,7 @@ namespace AxBriveVia
             {
                 throw new AxHost.InvalidActiveXStateException("FillList", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            bool fillListRet = this.ocx.FillList();
-            return fillListRet;
+            return this.ocx.FillList();
         }
 
         public virtual bool SetNull()
@@ -262,8 +259,7 @@ namespace AxBriveVia
             {
                 throw new AxHost.InvalidActiveXStateException("SetNull", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            bool setNullRet = this.ocx.SetNull();
-            return setNullRet;
+            return this.ocx.SetNull();
         }
 
         /// <summary>

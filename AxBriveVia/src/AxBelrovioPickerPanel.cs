@@ -633,8 +633,7 @@ public virtual System.Object SetNull ()
     {
         throw new AxHost.InvalidActiveXStateException("SetNull", AxHost.ActiveXInvokeKind.MethodInvoke);
     }
-    System.Object ret = this.ocx.SetNull();
-    return ret;
+    return this.ocx.SetNull();
 }
 /// <summary>
 /// ID is passed by reference, so any value the control writes into it reaches the caller's variable
@@ -646,8 +645,7 @@ public virtual System.Object SetCustomID (ref  int ID)
     {
         throw new AxHost.InvalidActiveXStateException("SetCustomID", AxHost.ActiveXInvokeKind.MethodInvoke);
     }
-    System.Object ret = this.ocx.SetCustomID(ref ID);
-    return ret;
+    return this.ocx.SetCustomID(ref ID);
 }
 /// <summary>
 /// Hooks the control's event interface to the multicaster. Any failure is swallowed and the cookie

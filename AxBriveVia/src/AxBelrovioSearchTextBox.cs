@@ -114,13 +114,11 @@ System.Type t=typeof(_BelrovioSearchTextBox); MethodInfo mi=t.GetMethod("AddList
 		/// </summary>
 		public virtual object AddListItem(ref string item, ref bool checkDuplication) {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("AddListItem", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			object returnValue =ocx.AddListItem(ref item, ref checkDuplication);
-			return returnValue;
+			return ocx.AddListItem(ref item, ref checkDuplication);
 		}
 		public virtual object Clear() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("Clear", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			object returnValue =ocx.Clear();
-			return returnValue;
+			return ocx.Clear();
 		}
 		protected override void CreateSink() {
 			try  { 

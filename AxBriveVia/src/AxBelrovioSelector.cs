@@ -695,8 +695,7 @@ public event System.EventHandler DblClick
 		{
 			if (ocx == null)
 				throw new AxHost.InvalidActiveXStateException("SolveQuotes", AxHost.ActiveXInvokeKind.MethodInvoke);
-			string _str = ocx.SolveQuotes(str);
-			return _str;
+			return ocx.SolveQuotes(str);
 		}
 		/// <summary>
 		/// Declared without override or new, so it hides Control.Refresh. A call through a Control
@@ -716,8 +715,7 @@ public event System.EventHandler DblClick
 		{
 			if (ocx == null)
 				throw new AxHost.InvalidActiveXStateException("SetNull", AxHost.ActiveXInvokeKind.MethodInvoke);
-			object _returnValue = ocx.SetNull();
-			return _returnValue;
+			return ocx.SetNull();
 		}
 
 		#region ActiveX Support Code

@@ -151,18 +151,15 @@ namespace AxBriveVia {
 		__BelrovioTime_KeyPressEventHandler _OnKeyPressEvent;
 		public virtual string GetTimeFormatted() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("GetTimeFormatted", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			string returnValue =ocx.GetTimeFormatted();
-			return returnValue;
+			return ocx.GetTimeFormatted();
 		}
 		public virtual System.DateTime GetTime() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("GetTime", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			System.DateTime returnValue =ocx.GetTime();
-			return returnValue;
+			return ocx.GetTime();
 		}
 		public virtual short GetTimeValue() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("GetTimeValue", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			short returnValue =ocx.GetTimeValue();
-			return returnValue;
+			return ocx.GetTimeValue();
 		}
 		/// <summary>
 		/// The control receives timeValue by reference and may change it. The caller sees the
@@ -170,8 +167,7 @@ namespace AxBriveVia {
 		/// </summary>
 		public virtual bool SetTimeValue(ref short timeValue) {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("SetTimeValue", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			bool returnValue =ocx.SetTimeValue(ref timeValue);
-			return returnValue;
+			return ocx.SetTimeValue(ref timeValue);
 		}
 		public virtual void SetNull() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("SetNull", AxHost.ActiveXInvokeKind.MethodInvoke); }
@@ -179,8 +175,7 @@ namespace AxBriveVia {
 		}
 		public virtual bool IsNull() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("IsNull", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			bool returnValue =ocx.IsNull();
-			return returnValue;
+			return ocx.IsNull();
 		}
 		public virtual void SetTime(DateTime t) {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("SetTime", AxHost.ActiveXInvokeKind.MethodInvoke); }

@@ -22,8 +22,7 @@ namespace AxBriveVia {
 		}
 		public virtual bool ClearShow() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("ClearShow", AxHost.ActiveXInvokeKind.MethodInvoke); }
-			bool returnValue =ocx.ClearShow();
-			return returnValue;
+			return ocx.ClearShow();
 		}
 		public virtual void Reload() {
 			if (ocx == null ) { throw new AxHost.InvalidActiveXStateException("Reload", AxHost.ActiveXInvokeKind.MethodInvoke); }

@@ -328,8 +328,7 @@ namespace AxcomOrganization
 		       throw new AxHost.InvalidActiveXStateException("ClearShow", AxHost.ActiveXInvokeKind.MethodInvoke);
 		    }
 		    // The control's return value is passed back without being converted or checked.
-		    object ClearShow_resultValue =  this.ocx.ClearShow() ;
-		    return ClearShow_resultValue;
+		    return this.ocx.ClearShow();
 		}
 		
 		/// <summary>
@@ -347,8 +346,7 @@ namespace AxcomOrganization
 		    }
 		    // iD is passed by reference, so the control may replace the caller's value. The result
 		    // object is returned as is.
-		    object View_resultValue =  this.ocx.View(ref iD) ;
-		    return View_resultValue;
+		    return this.ocx.View(ref iD);
 		}
 		
 		/// <summary>

@@ -332,8 +332,7 @@ namespace AxcomSaleReturn
             {
                 throw new AxHost.InvalidActiveXStateException("View", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            bool result = ocx.View(ref cSReturnID);
-            return result;
+            return ocx.View(ref cSReturnID);
         }
 
         public virtual void ClearShow()
@@ -355,8 +354,7 @@ namespace AxcomSaleReturn
             {
                 throw new AxHost.InvalidActiveXStateException("ViewTempDocs", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            object result = ocx.ViewTempDocs();
-            return result;
+            return ocx.ViewTempDocs();
         }
 
         public virtual object ViewFinalDocs()
@@ -365,8 +363,7 @@ namespace AxcomSaleReturn
             {
                 throw new AxHost.InvalidActiveXStateException("ViewFinalDocs", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            object result = ocx.ViewFinalDocs();
-            return result;
+            return ocx.ViewFinalDocs();
         }
 
         /// <summary>

@@ -98,8 +98,7 @@ namespace AxsidTaxCompany
 			{
                 throw new AxHost.InvalidActiveXStateException("ClearShow", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            System.Boolean returnObj = ocx.ClearShow();
-            return returnObj;
+            return ocx.ClearShow();
         }
 
         /// <summary>
@@ -112,8 +111,7 @@ namespace AxsidTaxCompany
 			{
                 throw new AxHost.InvalidActiveXStateException("View", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            System.Boolean returnObj = ocx.View(ref inID);
-            return returnObj;
+            return ocx.View(ref inID);
         }
 
         /// <summary>
@@ -126,8 +124,7 @@ namespace AxsidTaxCompany
 			{
                 throw new AxHost.InvalidActiveXStateException("ViewDetail", AxHost.ActiveXInvokeKind.MethodInvoke);
             }
-            System.Boolean returnObj = ocx.ViewDetail(ref inID, ref inSeq);
-            return returnObj;
+            return ocx.ViewDetail(ref inID, ref inSeq);
         }
 
         protected override void CreateSink()
