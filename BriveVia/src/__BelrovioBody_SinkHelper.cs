@@ -3,7 +3,7 @@ namespace BriveVia
     using System.Runtime.InteropServices;
 
     /// <summary>
-    /// Like the viewer sink, this one only carries its connection cookie and forwards no events.
+    /// Like the MDI viewer's sink, this one only carries its connection cookie and forwards no events.
     /// </summary>
     [TypeLibType(TypeLibTypeFlags.FHidden), ClassInterface(ClassInterfaceType.None)]
     public sealed class __BelrovioBody_SinkHelper : __BelrovioBody
