@@ -52,17 +52,24 @@ Public Class ADORecordSet : Implements IDisposable
                                 Me.RecordCount = dt.Rows.Count
                             Else
                                 dt = Nothing
+                                Me.RecordCount = 0
                             End If
                             ' Every successful Open restarts the cursor at the first row.
                             Me.curRow = 0
                             Me.AbsolutePosition = 0
+                            Me.State = ADORecordSetStates.adStateOpen
                         End Using 'ds
                     End Using 'adapter
                 End Using 'commandToSelectRecords
             End Using 'connectionToPrivateDb
 		Catch myException As System.Exception
-			' Errors are shown, not rethrown. The caller gets no exception, and dt keeps whatever
-			' table it held before.
+			' Errors are shown, not rethrown. The caller gets no exception, and the recordset is
+			' left empty and closed.
+			dt = Nothing
+			Me.RecordCount = 0
+			Me.curRow = 0
+			Me.AbsolutePosition = 0
+			Me.State = ADORecordSetStates.adStateClosed
 			MessageBox.Show(myException.Message + ControlChars.CrLf + " Query : """ + SQL + """", "خطا")
 		End Try
 	End Sub
@@ -84,13 +91,13 @@ Public Class ADORecordSet : Implements IDisposable
 	''' curRow is past the last row.
 	''' </summary>
 	Public Function EOF() As Boolean
-		Return Me.curRow >= Me.dt.Rows.Count
+		Return Me.dt Is Nothing OrElse Me.curRow >= Me.dt.Rows.Count
 	End Function
 	Public Function Fields(ByVal ColumnName As String) As Object
 		Return Me.dt.Rows(Me.curRow)(ColumnName)
 	End Function
 	Public Function IsNullFields(ByVal ColumnName As String) As Boolean
-		Return Me.dt.Rows(Me.curRow)(ColumnName) Is Nothing
+		Return Me.dt.Rows(Me.curRow).IsNull(ColumnName)
 	End Function
 
 	Public Function DBVal_Fields(ByVal ColumnName As String) As Integer
@@ -104,8 +111,8 @@ Public Class ADORecordSet : Implements IDisposable
 		Return Me.DBBool_Fields(ColumnName, False)
 	End Function
 	Public Function DBBool_Fields(ByVal ColumnName As String, ByVal NullValue As Boolean) As Boolean
-		If NullValue Then
-			Return Not (Classes.Util.DBVal(Me.dt.Rows(Me.curRow)(ColumnName).ToString()) = 0)
+		If Me.IsNullFields(ColumnName) Then
+			Return NullValue
 		Else
 			Return Not (Classes.Util.DBVal(Me.dt.Rows(Me.curRow)(ColumnName).ToString()) = 0)
 		End If
