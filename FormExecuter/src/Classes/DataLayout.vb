@@ -264,7 +264,7 @@ Namespace Classes
                 curConnection.Open()
 
                 Dim Res As SqlDataReader
-                Res = command.ExecuteReader
+                Res = command.ExecuteReader(CommandBehavior.CloseConnection)
                 Return Res
             Catch ex As Exception
                 Throw New Exception(ex.Message & vbCrLf & " Query : " & Chr(34) & queryString & Chr(34))
@@ -311,8 +311,11 @@ Namespace Classes
             command.CommandText = queryString
 
             curConnection.Open()
-            command.ExecuteNonQuery()
-            curConnection.Close()
+            Try
+                command.ExecuteNonQuery()
+            Finally
+                curConnection.Close()
+            End Try
 
         End Sub
 #End Region
@@ -350,9 +353,9 @@ Namespace Classes
             curConnection.Open()
             Try
                 command.ExecuteScalar()
-            Catch
+            Finally
+                curConnection.Close()
             End Try
-            curConnection.Close()
             For i As Integer = 0 To parameterNames.Count - 1
                 If (command.Parameters("@" & CStr(parameterNames.Item(i))).Direction = ParameterDirection.InputOutput) OrElse _
                    (command.Parameters("@" & CStr(parameterNames.Item(i))).Direction = ParameterDirection.Output) Then
@@ -1461,7 +1464,7 @@ Namespace Classes
                             refDataSet.Tables(defaultDataSetTableName).DefaultView.Sort = "ColOrder"
                             refColumnName = ""
                             If refDataSet.Tables(defaultDataSetTableName).Rows.Count <> 0 Then
-                                refColumnName = String.Concat(refDataSet.Tables(defaultDataSetTableName).Rows(0)("Name"))
+                                refColumnName = String.Concat(refDataSet.Tables(defaultDataSetTableName).DefaultView(0)("Name"))
                             End If
                             If refColumnName <> "" Then
                                 columnExpr = ""
@@ -1662,7 +1665,7 @@ Namespace Classes
         Public Function GetLastSerialCode(ByVal tableName As String, ByVal curID As Long) As Long
             '_________________________________________________________________________________________________________
             Dim tempObject As Object
-            tempObject = SelectScalar(tableName, "isnull(max(Code),0) as MCode", "ID<>" & curID)
+            tempObject = SelectScalar(tableName, "isnull(max(convert(bigint, Code)),0) as MCode", "ID<>" & curID)
             If Not tempObject Is Nothing Then
                 Return Long.Parse(tempObject)
             Else
@@ -1674,7 +1677,7 @@ Namespace Classes
         Public Function GetLastFloatSerialCode(ByVal tableName As String, ByVal curID As Long) As Long
             '_________________________________________________________________________________________________________
             Dim tempObject As Object
-            tempObject = SelectScalar(tableName, "isnull(max(Code),0) as MCode", "ID<>" & curID & " And " & tableName & _
+            tempObject = SelectScalar(tableName, "isnull(max(convert(bigint, Code)),0) as MCode", "ID<>" & curID & " And " & tableName & _
                                                  ".DoneDate<=(select DoneDate from " & tableName & _
                                                  " where ID=" & curID & ")")
 
@@ -1703,6 +1706,8 @@ Namespace Classes
             If dataSet.Tables(defaultDataSetTableName).Rows.Count <> 0 Then
                 accPeriodBeginDate = CStr(dataSet.Tables(defaultDataSetTableName).Rows(0)("BeginDate"))
                 accPeriodEndDate = CStr(dataSet.Tables(defaultDataSetTableName).Rows(0)("EndDate"))
+            Else
+                Return -1
             End If
 
 
@@ -1714,13 +1719,13 @@ Namespace Classes
         Public Function GetLastFinancialFloatSerialCode(ByVal tableName As String, ByVal curID As Long, ByVal accPeriodBeginDate As String, ByVal accPeriodEndDate As String) As Long
             '_________________________________________________________________________________________________________
             Dim tempObject As Object
-            tempObject = SelectScalar(tableName, "Code", "ID <> " & curID & " And  '" & Date.Parse(accPeriodBeginDate) & "'<=" & tableName & _
+            tempObject = SelectScalar(tableName, "max(convert(bigint, Code)) as MCode", "ID <> " & curID & " And  '" & Date.Parse(accPeriodBeginDate) & "'<=" & tableName & _
                                                  ".DoneDate and '" & Date.Parse(accPeriodEndDate) & "'>=" & tableName & _
                                                  ".DoneDate " & " And  " & tableName & _
                                                  ".DoneDate<=(select DoneDate from " & tableName & _
                                                  " where ID=" & curID & ")")
 
-            If Not tempObject Is Nothing Then
+            If Not tempObject Is Nothing AndAlso Not tempObject Is DBNull.Value Then
                 Return Long.Parse(tempObject) + 1
             Else
                 Return -1
@@ -1980,7 +1985,7 @@ Namespace Classes
         Public Function GetFinalSaveUserID(ByVal TableName As String, ByVal ID As Long) As Long
             '_________________________________________________________________________________________________________
 
-            Dim result As String = SelectScalar("tblBelrovioLog", "isnull(LastUpdaterUserID,0)", "TableName ='" & TableName & "'and ID= " & ID)
+            Dim result As String = SelectScalar("tblBelrovioLog", "isnull(FinalSaveUserID,0)", "TableName ='" & TableName & "'and ID= " & ID)
             If result = "" Then result = "0"
             Return Long.Parse(result)
         End Function
