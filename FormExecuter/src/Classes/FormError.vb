@@ -6,7 +6,7 @@ Namespace Classes
 Public Module FormError
 
     Sub DisplayError(ByVal ErrorNo As Integer, ByVal shortErrorDesc As String, ByVal longErrorDesc As String, ByVal captionText As String)
-        MessageBox.Show(captionText, shortErrorDesc)
+        MessageBox.Show(shortErrorDesc & Environment.NewLine & longErrorDesc, captionText)
     End Sub
 
     Sub DisplayError(ByVal ErrorNo As Integer, ByVal shortErrorDesc As String, ByVal longErrorDesc As String)
