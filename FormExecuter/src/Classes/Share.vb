@@ -62,9 +62,15 @@ Namespace Classes
         End Function
 
         ''' <summary>
-        ''' Each item's ToString is parsed as Long, and the first equal item is selected. An item
+        ''' A ComboBoxItem is compared by its Value; any other item's ToString is parsed as Long.
+        ''' The first equal item is selected. An item
         ''' that does not parse ends the search, clears the selection and returns False.
         ''' </summary>
+        Private Shared Function ItemDataOf(ByVal item As Object) As Long
+            If TypeOf item Is ComboBoxItem Then Return CType(item, ComboBoxItem).Value
+            Return Long.Parse(item.ToString)
+        End Function
+
         Public Shared Function SetComboByItemData( _
                     ByRef aCombo As ComboBox, _
                     ByVal sItemData As Long) As Boolean
@@ -72,7 +78,7 @@ Namespace Classes
                 Dim i As Integer
 
                 For i = 0 To aCombo.Items.Count - 1
-                    If Long.Parse(aCombo.Items(i).ToString) <> sItemData Then
+                    If ItemDataOf(aCombo.Items(i)) <> sItemData Then
                         'Do nothing
                     Else
                         aCombo.SelectedIndex = i
@@ -265,7 +271,7 @@ Namespace Classes
                   Char.GetNumericValue(s, 0) <= Char.GetNumericValue("9", 0) Then
                     iValue = Long.Parse(s)
                 Else
-                    iValue = CLng(Fix(Char.GetNumericValue(s, 0) - Char.GetNumericValue("A", 0) + 10))
+                    iValue = CLng(AscW(Char.ToUpper(s(0))) - AscW("A"c) + 10)
                 End If
                 ' Each character shifts the total by one hex place: "12" gives 1*16+2 = 18.
                 ToDecimal = ToDecimal * 16 + iValue
@@ -392,8 +398,11 @@ Namespace Classes
             Dim i As Integer
             Do
                 i = MyInStr(Start, s, FindStr)
-                If i > 0 Then
-                    s = Left(s, i - 1) & RepStr & Right(s, Len(s) - i - Len(FindStr) + 1)
+                If i > 0 AndAlso Mid(s, i, Len(FindStr)) = FindStr AndAlso _
+                        IsTokenEdge(s, i - 1) AndAlso IsTokenEdge(s, i + Len(FindStr)) Then
+                    s = Left(s, i - 1) & RepStr & Mid(s, i + Len(FindStr))
+                ElseIf i > 0 Then
+                    Start = i
                 Else
                     Exit Do
                 End If
@@ -402,7 +411,7 @@ Namespace Classes
         End Function
         Public Shared Function MyReplace(ByVal Expr As String, ByVal FindStr As String, _
              ByVal RepStr As String) As String
-            MyReplace = MyReplace(Expr, FindStr, RepStr, 0, Len(Expr))
+            MyReplace = MyReplace(Expr, FindStr, RepStr, 1, Len(Expr))
         End Function
         ''' <summary>
         ''' Start is 1-based and 0 means not found. A match is counted as a whole token only when
@@ -417,11 +426,19 @@ Namespace Classes
                 Exit Function
             End If
             'If separators stand on both sides return the index
-            If Not Share.IsSeparator(String1, MyInStr - 1) OrElse Not Share.IsSeparator(String1, MyInStr + Len(String2)) Then
+            If Not IsTokenEdge(String1, MyInStr - 1) OrElse Not IsTokenEdge(String1, MyInStr + Len(String2)) Then
                 'Return index of the next char
                 Return MyInStr + 1
             End If
             Return MyInStr
+        End Function
+
+        ''' <summary>
+        ''' Loc is 1-based; positions outside the string count as separators.
+        ''' </summary>
+        Private Shared Function IsTokenEdge(ByVal Str As String, ByVal Loc As Integer) As Boolean
+            If Loc < 1 OrElse Loc > Len(Str) Then Return True
+            Return IsSeparator(Str & " ", Loc)
         End Function
         Public Shared Sub PMsgBox(ByVal title As String, ByVal text As String)
             Routines.ShowMessageBoxFa(text, title, MessageBoxButtons.OK, MessageBoxIcon.Error)
