@@ -35,6 +35,7 @@ Public Class frmBrowser
     Private Sub frmBrowser_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Starts with no choice, so closing without picking returns -1.
         ID = -1
+        Me.KeyPreview = True
         Me.comPicker.SetNull()
     End Sub
     Private Sub frmBrowser_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
