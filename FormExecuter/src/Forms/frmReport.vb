@@ -120,7 +120,7 @@ Public Class frmReport
     ByVal Seq As Integer) As String
         Dim FileName As String
         FileName = ""
-        ' At most 2,000,000 bytes of FileData are read into this buffer.
+        ' The buffer is resized below to the full length of FileData.
         Dim outputBytes() As Byte = New Byte(1999999) {}
         Dim cn As System.Data.SqlClient.SqlConnection = Nothing
         cn = New System.Data.SqlClient.SqlConnection(Classes.UserSession.ConnectionString)
@@ -135,37 +135,40 @@ Public Class frmReport
             .Parameters.AddWithValue("@RowNumber", Seq)
         End With
 
-        cn.Open()
-        Dim dr As SqlClient.SqlDataReader
+        Dim dr As SqlClient.SqlDataReader = Nothing
+        Try
+            cn.Open()
 
-        dr = cmd.ExecuteReader()
-        ' Read moves to the first row; HasRows then decides whether the column reads below are
-        ' made.
-        dr.Read()
-        If dr.HasRows Then
-            Dim da As SqlClient.SqlDataAdapter = New SqlClient.SqlDataAdapter(cmd)
-            Dim ds As DataSet = New DataSet()
-            ' Column 2 is isLinked; a null IsExternal is read as 0, so the row is treated as
-            ' stored data.
-            If dr.GetBoolean(2) Then
-                FileName = dr.GetString(1)
-            Else
-                Dim bytesRead As Long = dr.GetBytes(0, 0, outputBytes, 0, outputBytes.Length)
-                Dim finfo As System.IO.FileInfo
-                ' GetTempFileName creates an empty .tmp file; it is overwritten below and never
-                ' deleted here.
-                finfo = New System.IO.FileInfo(System.IO.Path.GetTempFileName)
-                FileName = System.IO.Path.GetDirectoryName(finfo.FullName) & _
-                           "\" & _
-                           System.IO.Path.GetFileName(finfo.FullName)
-                Dim mstream As System.IO.FileStream
-                mstream = New System.IO.FileStream(FileName, IO.FileMode.Create)
-                mstream.Write(outputBytes, 0, CInt(bytesRead))
-                mstream.Close()
+            dr = cmd.ExecuteReader()
+            ' Read moves to the first row; HasRows then decides whether the column reads below are
+            ' made.
+            dr.Read()
+            If dr.HasRows Then
+                Dim da As SqlClient.SqlDataAdapter = New SqlClient.SqlDataAdapter(cmd)
+                Dim ds As DataSet = New DataSet()
+                ' Column 2 is isLinked; a null IsExternal is read as 0, so the row is treated as
+                ' stored data.
+                If dr.GetBoolean(2) Then
+                    FileName = dr.GetString(1)
+                Else
+                    outputBytes = New Byte(CInt(dr.GetBytes(0, 0, Nothing, 0, 0)) - 1) {}
+                    Dim bytesRead As Long = dr.GetBytes(0, 0, outputBytes, 0, outputBytes.Length)
+                    Dim finfo As System.IO.FileInfo
+                    ' GetTempFileName creates an empty .tmp file; it is overwritten below and never
+                    ' deleted here.
+                    finfo = New System.IO.FileInfo(System.IO.Path.GetTempFileName)
+                    FileName = System.IO.Path.GetDirectoryName(finfo.FullName) & _
+                               "\" & _
+                               System.IO.Path.GetFileName(finfo.FullName)
+                    Using mstream As New System.IO.FileStream(FileName, IO.FileMode.Create)
+                        mstream.Write(outputBytes, 0, CInt(bytesRead))
+                    End Using
+                End If
             End If
-        End If
-        cn.Close()
-        dr.Close()
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cn.Close()
+        End Try
         Return FileName
     End Function
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
