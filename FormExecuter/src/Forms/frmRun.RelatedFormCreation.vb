@@ -310,7 +310,7 @@ Partial Public Class frmRun
 
 #Region "BelrovioReport_DblClick"
 
-    Private Sub BelrovioReport_DblClick(ByVal Index As Integer, ByVal Cancel As Boolean)
+    Private Sub BelrovioReport_DblClick(ByVal Index As Integer, ByRef Cancel As Boolean)
         If mode = OperationModeEnum.op_Design Then Exit Sub
         If [Property](CType(Me.BelrovioReport(Index), AxBelrovioReport.AxBelrovioReport1).Tag, "IsBrowser") <> "1" Then
             If formMode = Util.FormStatus.Add Then
