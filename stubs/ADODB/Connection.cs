@@ -14,6 +14,8 @@ namespace ADODB
 #pragma warning restore CS0684
 	{
 		void Open(string ConnectionString = "", string UserID = "", string Password = "", int Options = -1);
+
+		void Close();
 	}
 
 	public class ConnectionClass : Connection
@@ -41,6 +43,11 @@ namespace ADODB
 			if (!string.IsNullOrEmpty(Password)) sql.Password = Password;
 			SqlConnection = new SqlConnection(sql.ConnectionString);
 			SqlConnection.Open();
+		}
+
+		public void Close()
+		{
+			SqlConnection.Close();
 		}
 	}
 }

@@ -185,8 +185,9 @@ Partial Public Class frmRun
             .rssqlCommand3.Open("Select Min(FormTypeID) as FormTypeID from tblBelrovioTableFormRelationship Where FormTypeID in " & _
                             "(Select ID from tblBelrovioFormType Where IsNull(IsSystemBuilt, 1)=1)" & _
                             " and IsMaster = 1 and TableName like '" & Replace(TableName, "'", "''") & "'")
-            If .rssqlCommand3.RecordCount > 0 Then
+            If .rssqlCommand3.RecordCount > 0 AndAlso .rssqlCommand3.Fields("FormTypeID").ToString <> "" Then
                 FormTypeID = DBVal(.rssqlCommand3.Fields("FormTypeID").ToString)
+                .rssqlCommand3.Close()
                 Return NonformView(FormTypeID, IDWhereClause, CalledValueString)
             End If
             .rssqlCommand3.Close()
@@ -518,9 +519,9 @@ fails:
         , DBVal(DataHub.rssqlBelrovioFormSecurePositions.Fields("StatusTypeID").ToString), _
           IIf(True, "1900/01/01", ""), "", DBVal(DataHub.rssqlBelrovioFormSecurePositions.Fields("FollowUpPositionID").ToString), _
           -1, -1, _
-          IIf(DataHub.rssqlBelrovioFormSecurePositions.Fields("FollowUpDeadlineDate").ToString = "", DataHub.rssqlBelrovioFormSecurePositions.Fields("FollowUpDeadlineDate").ToString, "1900/01/01"), DataHub.rssqlBelrovioFormSecurePositions.Fields("FarsiFollowUpDeadlineDate").ToString, _
+          IIf(DataHub.rssqlBelrovioFormSecurePositions.Fields("FollowUpDeadlineDate").ToString <> "", DataHub.rssqlBelrovioFormSecurePositions.Fields("FollowUpDeadlineDate").ToString, "1900/01/01"), DataHub.rssqlBelrovioFormSecurePositions.Fields("FarsiFollowUpDeadlineDate").ToString, _
           UserSession.PositionID, UserSession.EmployeeID, UserSession.ID, -1, -1, -1, -1, -1, -1, 43, datToday.EnglishDate.ToShortDateString, datToday.FarsiDate, _
-          DataHub.rssqlBelrovioFormSecurePositions.Fields("Description").ToString, IIf(DataHub.rssqlBelrovioFormSecurePositions.Fields("LastReceiveDate").ToString = "", DataHub.rssqlBelrovioFormSecurePositions.Fields("LastReceiveDate").ToString, "1900/01/01"), DataHub.rssqlBelrovioFormSecurePositions.Fields("FarsiLastReceiveDate").ToString, -1, DBVal(DataHub.rssqlBelrovioFormSecurePositions.Fields("FormID").ToString), DBVal(DataHub.rssqlBelrovioFormSecurePositions.Fields("formtypeID").ToString), gtcCurrentTime.Hour * 60 + gtcCurrentTime.Minute)
+          DataHub.rssqlBelrovioFormSecurePositions.Fields("Description").ToString, IIf(DataHub.rssqlBelrovioFormSecurePositions.Fields("LastReceiveDate").ToString <> "", DataHub.rssqlBelrovioFormSecurePositions.Fields("LastReceiveDate").ToString, "1900/01/01"), DataHub.rssqlBelrovioFormSecurePositions.Fields("FarsiLastReceiveDate").ToString, -1, DBVal(DataHub.rssqlBelrovioFormSecurePositions.Fields("FormID").ToString), DBVal(DataHub.rssqlBelrovioFormSecurePositions.Fields("formtypeID").ToString), gtcCurrentTime.Hour * 60 + gtcCurrentTime.Minute)
             End If
             DataHub.rssqlBelrovioFormSecurePositions.Close()
 
@@ -682,6 +683,7 @@ fails:
                                         If .State <> ADORecordSetStates.adStateClosed Then .Close()
                                     End With
                                 End Using
+                                tmpConn.Close()
                             End If
 
                             ControlsCount = 0
@@ -749,6 +751,7 @@ fails:
                                 targetPredicate.TargetControlArray = targetControlArray
 
                                 Predicates(PredicateIndex) = targetPredicate
+                                .Close()
                             End With
                         End If
 
