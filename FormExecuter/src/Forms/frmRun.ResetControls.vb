@@ -116,12 +116,12 @@ NextCtrl:
                     ' contains it keep their existing where clauses; all others have them
                     ' overwritten, not appended.
                     If InStr(sltBox.ViewMajor.ToLower, "_global") <= 0 Then
-                        ' Both list clauses depend on LocationID > 0; otherwise the clause is set
-                        ' to empty. With LocationID 5 and TimeID 7 the result is "
-                        ' IsNull(AccountLocationID,5)=5 and  IsNull(AccountTimeID,7)=7", so rows
+                        ' The location clause depends on LocationID > 0 and the period clause on
+                        ' TimeID > 0; otherwise each is empty. With LocationID 5 and TimeID 7 the
+                        ' result is " IsNull(AccountLocationID,5)=5 and  IsNull(AccountTimeID,7)=7", so rows
                         ' with a null location or period also pass.
                         sltBox.WhereClauseOfList = IIf(Account.LocationID > 0, " IsNull(AccountLocationID," & Account.LocationID.ToString & ")=" & Account.LocationID.ToString, "")
-                        sltBox.WhereClauseOfList = sltBox.WhereClauseOfList & IIf(sltBox.WhereClauseOfList <> "", " and ", "") & IIf(Account.LocationID > 0, " IsNull(AccountTimeID," & Account.TimeID.ToString & ")=" & Account.TimeID.ToString, "")
+                        sltBox.WhereClauseOfList = sltBox.WhereClauseOfList & IIf(sltBox.WhereClauseOfList <> "", " and ", "") & IIf(Account.TimeID > 0, " IsNull(AccountTimeID," & Account.TimeID.ToString & ")=" & Account.TimeID.ToString, "")
                         sltBox.WhereClauseOfTree = sltBox.WhereClauseOfList
                     End If
                 End If
@@ -201,9 +201,9 @@ CheckNext:
                         ' before each Open.
                         If .State <> FormExecuter.Classes.ADORecordSetStates.adStateClosed Then .Close()
                         lngReportID = DBVal(GetParamterValueStr([Property](CType(BelrovioReport.Item(i), AxBelrovioReport.AxBelrovioReport1).Tag.ToString, "ID"), "int"))
-                        ' lngFormTypeID is not reset per report. When no form type has this
-                        ' SearchReportID, the value from the previous report, or 0 for the first,
-                        ' is used.
+                        ' lngFormTypeID is reset per report. When no form type has this
+                        ' SearchReportID, 0 is used.
+                        lngFormTypeID = 0
                         .Open("Select ID from tblBelrovioFormType Where SearchReportID=" & lngReportID)
                         If .RecordCount > 0 Then
                             lngFormTypeID = DBVal(.Fields("ID").ToString)
@@ -218,7 +218,7 @@ CheckNext:
                                 ' Each "$<controlID>" in the invoked string becomes
                                 ' "@<parameterID>". With ID 12 and ParameterID 3, "$12=5" becomes
                                 ' "@3=5".
-                                s = Replace(s, "$" & .Fields("ID").ToString, "@" & .Fields("ParameterID").ToString)
+                                s = System.Text.RegularExpressions.Regex.Replace(s, System.Text.RegularExpressions.Regex.Escape("$" & .Fields("ID").ToString) & "(?!\d)", "@" & .Fields("ParameterID").ToString)
                                 .MoveNext()
                             Loop
                         Else
@@ -247,6 +247,7 @@ lblNextReport:
                     With rs
                         If .State <> FormExecuter.Classes.ADORecordSetStates.adStateClosed Then .Close()
                         lngReportID = DBVal(GetParamterValueStr([Property](CType(BelrovioReportX.Item(i), BelrovioReportX.BelrovioReport1).Tag.ToString, "ID"), "int"))
+                        lngFormTypeID = 0
                         .Open("Select ID from tblBelrovioFormType Where SearchReportID=" & lngReportID)
                         If .RecordCount > 0 Then
                             lngFormTypeID = DBVal(.Fields("ID").ToString)
@@ -256,7 +257,7 @@ lblNextReport:
                         If .RecordCount > 0 AndAlso Trim(CurInvokedValueStr) <> "" Then
                             s = CurInvokedValueStr
                             Do While Not .EOF
-                                s = Replace(s, "$" & .Fields("ID").ToString, "@" & .Fields("ParameterID").ToString)
+                                s = System.Text.RegularExpressions.Regex.Replace(s, System.Text.RegularExpressions.Regex.Escape("$" & .Fields("ID").ToString) & "(?!\d)", "@" & .Fields("ParameterID").ToString)
                                 .MoveNext()
                             Loop
                         Else
