@@ -334,7 +334,7 @@ Partial Public Class frmRun
             Else
                 picker.Enabled = ([Property](picker.Tag, "Enabled") <> DISABLED_CAPTION)
                 If picker.Enabled Then
-                    picker.Enabled = True
+                    picker.Enabled = (formMode <> FormStatus.View) AndAlso (formMode <> FormStatus.None)
                 End If
                 If ((Not (isTempSave)) OrElse (Code = "")) AndAlso ((formMode <> FormStatus.Edit) OrElse (FormEditable(UserSession.PositionID))) Then
                 Else
@@ -381,13 +381,15 @@ Partial Public Class frmRun
 
         For iIndex = 0 To cmb.Count - 1
             combo = cmb.Item(iIndex)
-            ' Combos are never disabled by mode here, only by their tag. In the locked state the
-            ' style switches from DropDownList to DropDown.
+            ' Combos are never disabled by mode here, only by their tag and the locked state. In
+            ' the locked state the style switches from DropDownList to DropDown and the combo is
+            ' disabled.
             combo.DropDownStyle = ComboBoxStyle.DropDownList
             combo.Enabled = ([Property](combo.Tag, "Enabled") <> DISABLED_CAPTION)
             If ((Not (isTempSave)) OrElse (Code = "")) AndAlso ((formMode <> FormStatus.Edit) OrElse (FormEditable(UserSession.PositionID))) Then
             Else
                 combo.DropDownStyle = ComboBoxStyle.DropDown
+                combo.Enabled = False
             End If
         Next iIndex
 
