@@ -152,7 +152,7 @@ Partial Public Class frmRun
             Next
 
             For i = 0 To txl.Count - 1
-                Dim txltem As TextBox = txt(i)
+                Dim txltem As TextBox = txl(i)
                 txltem.ReadOnly = True
                 txltem.Enabled = False
             Next
@@ -380,30 +380,39 @@ Partial Public Class frmRun
         sqlConnShow = New SqlClient.SqlConnection(ConnectionString)
         sqlCmdShow.Connection = sqlConnShow
         sqlCmdShow.CommandText = "select FileData,FileName from tblBelrovioFormAttachment where FileData is not null and FormTypeID=" & FormID & " and FormID=" & DBVal(s_CurrentFormData)
-        sqlConnShow.Open()
-        Dim rdrShow As SqlClient.SqlDataReader = sqlCmdShow.ExecuteReader
-        rdrShow.Read()
-        If hasMainImage = True Then
-            'READ AND SHOW MAIN FILE DATA
-            rdrShow.GetBytes(0, 0, byt, 0, byt.Length) 'Save FileFromServer TO Temp Folder
-            Dim inf As New IO.FileInfo(IO.Path.GetTempFileName())
-            Dim strFilePath As String = IO.Path.GetDirectoryName(inf.FullName) & "\" & IO.Path.GetFileNameWithoutExtension(inf.FullName) & CStr(rdrShow.Item(1))
-            Try
-                IO.File.Move(inf.FullName, strFilePath)
-            Catch ex As Exception
+        Dim rdrShow As SqlClient.SqlDataReader = Nothing
+        Try
+            sqlConnShow.Open()
+            rdrShow = sqlCmdShow.ExecuteReader
+            rdrShow.Read()
+            Dim oldImage As System.Drawing.Image = picture.Image
+            If hasMainImage = True Then
+                'READ AND SHOW MAIN FILE DATA
+                byt = DirectCast(rdrShow.Item(0), Byte()) 'Save FileFromServer TO Temp Folder
+                Dim inf As New IO.FileInfo(IO.Path.GetTempFileName())
+                Dim strFilePath As String = IO.Path.GetDirectoryName(inf.FullName) & "\" & IO.Path.GetFileNameWithoutExtension(inf.FullName) & CStr(rdrShow.Item(1))
+                Try
+                    IO.File.Move(inf.FullName, strFilePath)
+                Catch ex As Exception
 
-            End Try
-            Dim fs As New IO.FileStream(strFilePath, IO.FileMode.Create)
-            fs.Write(byt, 0, byt.Length)
-            fs.Close()
+                End Try
+                Dim fs As New IO.FileStream(strFilePath, IO.FileMode.Create)
+                fs.Write(byt, 0, byt.Length)
+                fs.Close()
 
-            picture.Image = System.Drawing.Image.FromFile(strFilePath)
-        Else
-            'NO FILE HERE - DO NOTHING
-            picture.Image = Nothing
-        End If
-        rdrShow.Close()
-        sqlConnShow.Close()
+                Using img As System.Drawing.Image = System.Drawing.Image.FromFile(strFilePath)
+                    picture.Image = New System.Drawing.Bitmap(img)
+                End Using
+                IO.File.Delete(strFilePath)
+            Else
+                'NO FILE HERE - DO NOTHING
+                picture.Image = Nothing
+            End If
+            If oldImage IsNot Nothing Then oldImage.Dispose()
+        Finally
+            If rdrShow IsNot Nothing Then rdrShow.Close()
+            sqlConnShow.Close()
+        End Try
         Return ret
     End Function
 
