@@ -189,9 +189,9 @@ Partial Public Class frmRun
         For i = 0 To chk.Count - 1
             ck = chk.Item(i)
             If (LCase([Property](ck.Tag.ToString(), "ColumnName")) = FieldName) AndAlso ((LCase(ControlName) = "") OrElse (LCase([Property](ck.Tag.ToString(), "Name")) = ControlName)) Then
-                ' CBool accepts "True", "False" or numeric text. An empty string raises
-                ' InvalidCastException.
-                ck.Checked = CBool(FieldValue)
+                ' CBool accepts "True", "False" or numeric text. An empty string leaves the
+                ' box unchecked.
+                ck.Checked = (FieldValue <> "" AndAlso CBool(FieldValue))
                 Exit Sub
             End If
         Next
@@ -497,10 +497,12 @@ Partial Public Class frmRun
             If (DataHub.rssqlBelrovioFormSecurePositions.RecordCount > 0) Then
                 DataHub.rssqlBelrovioFormSecurePositions.Close()
 
-                ' Only direct children of the form are checked. Each must carry a Tag whose
-                ' ColumnName names the column; an empty name is skipped.
+                ' Only direct children of the form are checked. A Tag's ColumnName names the
+                ' column; a control without a Tag or with an empty name is skipped.
                 For Each colControl As Control In Me.Controls
                     Dim colName As String
+
+                    If colControl.Tag Is Nothing Then Continue For
 
                     colName = [Property](colControl.Tag.ToString(), "ColumnName")
 
