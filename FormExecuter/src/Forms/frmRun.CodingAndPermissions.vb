@@ -289,7 +289,7 @@ Partial Public Class frmRun
             End If
             Return True
         Else
-            Return True
+            Return False
         End If
     End Function
 
@@ -379,7 +379,7 @@ Partial Public Class frmRun
                     Do While (i > 0 AndAlso tblName = "")
                         masterFormExists = True
                         If i > 1 Then
-                            If Not IsDelimiter(s(i - 1)) Then
+                            If Not IsDelimiter(s(i - 2)) Then
                                 masterFormExists = False
                             End If
                         Else
@@ -387,7 +387,7 @@ Partial Public Class frmRun
                         End If
 
                         If i + 4 <= Len(s) Then
-                            If Not IsDelimiter(s(i + 4)) Then
+                            If Not IsDelimiter(s(i + 3)) Then
                                 masterFormExists = False
                             End If
                         Else
@@ -395,11 +395,11 @@ Partial Public Class frmRun
                         End If
                         If masterFormExists Then
                             j = i + 4
-                            Do While IsDelimiter(s(j)) AndAlso (j <= Len(s))
+                            Do While (j <= Len(s)) AndAlso IsDelimiter(s(j - 1))
                                 j = CInt(j + 1)
                             Loop
                             i = j
-                            Do While (Not IsDelimiter(s(j)) AndAlso (j <= Len(s)))
+                            Do While ((j <= Len(s)) AndAlso Not IsDelimiter(s(j - 1)))
                                 If j <= Len(s) Then
                                     j = CInt(j + 1)
                                 End If
@@ -463,7 +463,7 @@ Partial Public Class frmRun
     Public Function IsDelimiter(ByVal inCh As Char) As Boolean
         Try
             Select Case inCh
-                Case ChrW(20), ControlChars.Cr, ChrW(7)
+                Case " "c, ControlChars.Cr, ControlChars.Tab
                     Return True
             End Select
             'It Can be possible that you want to let 
