@@ -174,7 +174,7 @@ Namespace Forms
         End Sub
 
         Private Sub colorPickerCustomScheme_ExpandChange(ByVal sender As Object, ByVal e As EventArgs)
-            If Not colorPickerCustomScheme.Expanded Then
+            If colorPickerCustomScheme.Expanded Then
                 m_ColorSelected = False
                 m_BaseColorScheme = (CType(GlobalManager.Renderer, Office2007Renderer)).ColorTable.InitialColorScheme
             Else
@@ -478,8 +478,8 @@ Namespace Forms
                     If rtID <= 0 Then Exit Sub
                     GotoEditMode("ID=" & rtID)
                 End Using
-            Catch
-
+            Catch ex As Exception
+                FarsiMessageBox("خطا", ex.Message)
             End Try
         End Sub
 
@@ -649,7 +649,8 @@ Namespace Forms
 
                 GotoEditMode(fltr)
                 gmy.Focus()
-            Catch
+            Catch ex As Exception
+                FarsiMessageBox("خطا", ex.Message)
             End Try
         End Sub
 
@@ -664,7 +665,8 @@ Namespace Forms
                 fltr = gmy.UniqueWC
                 GotoEditMode(fltr)
                 gmy.Focus()
-            Catch
+            Catch ex As Exception
+                FarsiMessageBox("خطا", ex.Message)
             End Try
         End Sub
 
