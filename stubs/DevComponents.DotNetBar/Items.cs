@@ -159,9 +159,22 @@ namespace DevComponents.DotNetBar
 
 		public event ColorPreviewEventHandler ColorPreview;
 
+		private bool expanded;
+
+		public event EventHandler ExpandChange;
+
 		public bool AutoExpandOnClick { get; set; }
 
-		public bool Expanded { get; set; }
+		public bool Expanded
+		{
+			get { return expanded; }
+			set
+			{
+				if (expanded == value) return;
+				expanded = value;
+				ExpandChange?.Invoke(this, EventArgs.Empty);
+			}
+		}
 
 		public Color SelectedColor
 		{

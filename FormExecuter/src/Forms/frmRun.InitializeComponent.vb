@@ -546,7 +546,7 @@ Partial Public Class frmRun
         Me.colorPickerCustomScheme.Text = "Custom"
         Me.colorPickerCustomScheme.ThemeAware = True
         AddHandler Me.colorPickerCustomScheme.SelectedColorChanged, AddressOf Me.colorPickerCustomScheme_SelectedColorChanged
-        AddHandler Me.colorPickerCustomScheme.EnabledChanged, AddressOf Me.colorPickerCustomScheme_ExpandChange
+        AddHandler Me.colorPickerCustomScheme.ExpandChange, AddressOf Me.colorPickerCustomScheme_ExpandChange
         AddHandler Me.colorPickerCustomScheme.ColorPreview, AddressOf Me.colorPickerCustomScheme_ColorPreview
         '
         'tabInformation
