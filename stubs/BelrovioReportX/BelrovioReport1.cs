@@ -5,7 +5,7 @@ namespace BelrovioReportX
 	using System;
 	using System.Windows.Forms;
 
-	public delegate void myDblClickEventHandler(object sender, bool cancel);
+	public delegate void myDblClickEventHandler(object sender, ref bool cancel);
 
 	public delegate void myInvokeViewEventHandler(object sender, int FormTypeID, string UniqueWC, string InvokedValueStr);
 
@@ -63,7 +63,8 @@ namespace BelrovioReportX
 		protected override void OnDoubleClick(EventArgs e)
 		{
 			base.OnDoubleClick(e);
-			myDblClick?.Invoke(this, false);
+			bool cancel = false;
+			myDblClick?.Invoke(this, ref cancel);
 		}
 	}
 }

@@ -105,7 +105,7 @@ Partial Public Class frmRun
 
 #End Region
 
-    Private Sub BelrovioReportX_myDblClick(ByVal sender As Object, ByVal cancel As Boolean)
+    Private Sub BelrovioReportX_myDblClick(ByVal sender As Object, ByRef cancel As Boolean)
         Dim I As Integer = -1
         Dim isWrite As Boolean = False
         Dim RepX As BelrovioReportX.BelrovioReport1 = sender
