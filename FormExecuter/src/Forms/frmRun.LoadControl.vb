@@ -156,8 +156,8 @@ Partial Public Class frmRun
                         varDefaultValue = DefaultValue(rs.Fields("DefaultExpression").ToString & "", rs.Fields("Type").ToString & "").ToString
                         If Not varDefaultValue.ToString = "" Then
                             CType(Me.tim(index), AxBriveVia.AxBelrovioTime).Hour = Date.Now.Hour()
+                            CType(Me.tim(index), AxBriveVia.AxBelrovioTime).Minute = Date.Now.Minute()
                         End If
-                        CType(Me.tim(index), AxBriveVia.AxBelrovioTime).Minute = Date.Now.Minute()
                         canVaryHeight = False
                         canVaryWidth = False
                     Case 10 ' TYPE_DURATION
@@ -448,7 +448,6 @@ Partial Public Class frmRun
                         xControl = ntp
                         index = Me.ntp.Count - 1
                         xControl.Name = "ntp_" & index
-                        index = Me.ntp.Count
                         ntp.OLEConnectionString = OLEConnectionString
                         ' Height is fixed at 23 with canVaryHeight False, which the Tag records as
                         ' canVaryHeight=0.
