@@ -159,9 +159,12 @@ Partial Public Class frmRun
                 If rs.RecordCount <= 0 Then
 
                 Else
-                    If InStr(1, DefaultExpression, "#" & rs.Fields("ID").ToString()) > 0 Then
-                        DefaultExpression = Replace(DefaultExpression, "#" & rs.Fields("ID").ToString(), ControlValue(DBVal(rs.Fields("ID").ToString())))
-                    End If
+                    Do While Not rs.EOF
+                        If InStr(1, DefaultExpression, "#" & rs.Fields("ID").ToString()) > 0 Then
+                            DefaultExpression = Replace(DefaultExpression, "#" & rs.Fields("ID").ToString(), ControlValue(DBVal(rs.Fields("ID").ToString())))
+                        End If
+                        rs.MoveNext()
+                    Loop
                 End If
                 rs.Close()
 
@@ -186,8 +189,9 @@ Partial Public Class frmRun
             rs.Open("Select Top 1 " & DefaultExpression & " as Val from sysobjects ")
             If rs.RecordCount <= 0 Then
             Else
+                Dim ValStr As String = rs.Fields("Val").ToString()
                 rs.Close()
-                Return rs.Fields("Val").ToString()
+                Return ValStr
             End If
             rs.Close()
             Return ""
@@ -231,7 +235,7 @@ Partial Public Class frmRun
         ParamterValueStr = Replace(ParamterValueStr, THIS_USER, If(Util.IsNumericDBType(inType), UserSession.ID.ToString(), "'" & UserSession.UserName & "'"))
 
         ParamterValueStr = Replace(ParamterValueStr, THIS_DATE, " GetDate() ")
-        ParamterValueStr = Replace(ParamterValueStr, THIS_TIME, " ltrim(rtrim(left(right(getdate(), 8), 5))) ")
+        ParamterValueStr = Replace(ParamterValueStr, THIS_TIME, " ltrim(rtrim(left(right(getdate(), 8), 6))) ")
 
 
         Return ParamterValueStr
@@ -321,6 +325,7 @@ Partial Public Class frmRun
                         If IsCmdAllocateNumber(Index) Then
                             If DataHub.spBelrovioLockForm(FormID, DBVal(PrimaryKeyValue), UserSession.ID) <> 0 Then
                                 FarsiMessageBox("خطا", "در حال حاضر فرد دیگری در حال تخصیص شماره می باشد.")
+                                Exit Sub
                             End If
                         End If
                         If .Enabled Then
