@@ -433,6 +433,7 @@ Partial Public Class frmRun
                     ' right after.
                     If DataHub.spBelrovioLockForm(FormID, DBVal(strPrimaryKeyValue), UserSession.ID) <> 0 Then
                         FarsiMessageBox("خطا", "در حال حاضر فرد دیگری در حال تخصیص شماره می باشد.")
+                        Exit Sub
                     End If
                 End If
 
@@ -612,7 +613,7 @@ Partial Public Class frmRun
 
                 End If
             Case 19 ' Save Final Save and Call Stored Procedure
-                If Not CheckUserPermission(FormID, FormActionsEnum.faTempSave) Then
+                If Not CheckUserPermission(FormID, FormActionsEnum.faFinalSave) Then
                     FarsiMessageBox("خطا", "شما مجوز انجام این عمل را در اختیار ندارید. به نگهدارنده سیستم مراجعه نمایید.")
                 Else
                     If formMode = FormStatus.Edit Then
