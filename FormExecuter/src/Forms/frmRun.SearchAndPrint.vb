@@ -130,6 +130,7 @@ Namespace Forms
                         Try
                             CType(Util.frmSearchArray(i), frmSearch).Close()
                             Util.frmSearchArray.RemoveAt(i)
+                            i -= 1
                         Catch
                         End Try
                     End If
@@ -193,6 +194,8 @@ Namespace Forms
                         CType(Util.frmSearchArray(idx), frmSearch).Show()
                     Catch
                     End Try
+
+                    Return True
                 End If
             End If
 
