@@ -77,8 +77,8 @@ Partial Public Class frmRun
                 If rssql.State <> ADORecordSetStates.adStateClosed Then rssql.Close()
                 rssql.Open("Select isnull(Code,'') as Code from " & TableName & " Where ID = " & EntityID)
                 If rssql.RecordCount <> 0 Then
-                    rssql.Close()
                     EntityCodeOld = rssql.Fields("Code").ToString()
+                    rssql.Close()
                 Else
                     rssql.Close()
                 End If
@@ -529,7 +529,7 @@ Partial Public Class frmRun
                                     strRelComboValue = DBVal(ControlValue(DBVal([Property](xCtrl.Tag, "ControlID")))).ToString()
                                 End If
                             End If
-                            DataHub.rssqlCommon1.Source = "Update " & [Property](RelForm, "TableName") & " SET " & [Property](RelForm, "UpdatedCol") & " = " & IIf(isRelForm, "'" & strRelNonComboValue & "'", strRelComboValue) & _
+                            DataHub.rssqlCommon1.Source = "Update " & [Property](RelForm, "TableName") & " SET " & [Property](RelForm, "UpdatedCol") & " = " & IIf(isRelForm, strRelNonComboValue, strRelComboValue) & _
                                                " Where " & [Property](RelForm, "WhereClause")
                             DataHub.rssqlCommon1.Open()
                         End If
@@ -633,6 +633,7 @@ Partial Public Class frmRun
 
                             rssql.Open("Select LastUpdaterUserID, LastUpdateDate, FarsiLastUpdateDate from tblBelrovioLog where TableName = '" & TableName & "' and ID = " & CurID)
                             If rssql.RecordCount = 0 Then
+                                rssql.Close()
                                 rssql.Source = "Insert Into tblBelrovioLog(TableName,ID,FormTypeID,Description,CreatorUserID,CreateDate,FarsiCreateDate," & _
                                                "LastUpdaterUserID,LastUpdateDate,FarsiLastUpdateDate,ByLastUpdaterUserID,ByLastUpdateDate," & _
                                                "FarsiByLastUpdateDate, FinalSaveUserID,FinalSaveDate,FarsiFinalSaveDate,BackToTempStateUserID,BackToTempStateDate,FarsiBackToTempStateDate) " & _
@@ -690,7 +691,7 @@ Partial Public Class frmRun
                         Call GotoEditMode(ThirdQuery)
                     End If
                 End If
-                If DataHub.rssqlCommon1.State <> ADORecordSetStates.adStateOpen Then DataHub.rssqlCommon1.Close()
+                If DataHub.rssqlCommon1.State = ADORecordSetStates.adStateOpen Then DataHub.rssqlCommon1.Close()
             End Using
             UpdateLogTable()
 
