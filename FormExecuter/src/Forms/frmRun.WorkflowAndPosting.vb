@@ -267,18 +267,16 @@ Partial Public Class frmRun
         Using rsSecure As FormExecuter.Classes.ADORecordSet = DataHub.rssqlBelrovioFormSecurePositions
             With rsSecure
                 If .State = FormExecuter.Classes.ADORecordSetStates.adStateOpen Then .Close()
-                ' This reads the field ProcessInstanceID, which is set from inProcessInstanceID
-                ' only further down, so the lookup uses whatever value the field already held.
-                .Source = "select ProcessID from tblKGProcessInstances where ID=" & ProcessInstanceID
+                ' This reads the instance row for inProcessInstanceID, the ID passed in.
+                .Source = "select ProcessID from tblKGProcessInstances where ID=" & inProcessInstanceID
                 .Open()
                 If .RecordCount > 0 Then
                     StartProcessStepID = DBVal(.Fields("ProcessID").ToString())
                 End If
                 .Close()
 
-                ' If several steps have type 3, the first row returned is used, because the query
-                ' has no MIN despite the alias.
-                .Source = "select ID as minID from tblKGProcessSteps where ProcessID= " & StartProcessStepID & " and StepTypeID =3"
+                ' If several steps have type 3, the one with the lowest ID is used.
+                .Source = "select top 1 ID as minID from tblKGProcessSteps where ProcessID= " & StartProcessStepID & " and StepTypeID =3 order by ID"
                 .Open()
                 If .RecordCount > 0 Then
                     MFirstStepID = DBVal(.Fields("minID").ToString())
@@ -445,9 +443,9 @@ Partial Public Class frmRun
                 '2   fill next steps
                 .Source = "select NextProcessStepID, EntryConditionID, Sequence  from tblKGProcessNextSteps where ProcessStepID=" & MFirstStepID
                 .Open()
+                NextStepProcessArray_Count = 0
+                NextStepProcessArray = New ArrayList
                 If .RecordCount > 0 Then
-                    NextStepProcessArray_Count = 0
-                    NextStepProcessArray = New ArrayList
                     NextStepProcessArray.Clear()
                     While Not .EOF
                         NextStepProcessArray_Count = NextStepProcessArray_Count + 1
@@ -536,11 +534,11 @@ Partial Public Class frmRun
                         .Source = CType(NextStepProcessArray.Item(counter1), processNext).ConditionQueryStr
                         .Open()
 
-                        ' If the query returns no rows, result keeps the value from the previous
-                        ' condition, or stays empty for the first one, because it is reset only
-                        ' before the loop.
+                        ' If the query returns no rows, result is left empty for this condition.
                         If .RecordCount > 0 Then
                             result = DBVal(.Fields(0).ToString()).ToString
+                        Else
+                            result = ""
                         End If
                         .Close()
                         ' check values
@@ -549,8 +547,8 @@ Partial Public Class frmRun
                         ' equals AbsoluteValue. Failing that, it passes when the result lies in
                         ' the inclusive range MinValue to MaxValue, and -1 in either bound turns
                         ' the range test off. With Min 10 and Max 20, a result of 15 or 20 passes
-                        ' and 21 does not. An empty AbsoluteValue skips both tests.
-                        If pnext.ConditionAlternatives.AbsoluteValue <> "" Then
+                        ' and 21 does not. An empty AbsoluteValue or an empty result skips both tests.
+                        If pnext.ConditionAlternatives.AbsoluteValue <> "" AndAlso result <> "" Then
                             ' Compare with AbsoluteValue
                             If [CCur](result).ToString() = pnext.ConditionAlternatives.AbsoluteValue Then
                                 pnext.ISHas = True
@@ -646,9 +644,9 @@ Partial Public Class frmRun
                             .Close()
                         End If
 
-                        ' Links are removed whether the record appears as the base or the related
+                        ' Links are removed whether the record appears as the reference or the related
                         ' side.
-                        .Source = "delete from  tblBelrovioRelatedForms where (BaseformTypeID=" & MformTypeID & " and BaseformID=" & MformID & " ) Or (RelatedformTypeID=" & MformTypeID & " and RelatedformID=" & MformID & " ) "
+                        .Source = "delete from  tblBelrovioRelatedForms where (ReferenceFormTypeID=" & MformTypeID & " and ReferenceFormID=" & MformID & " ) Or (RelatedformTypeID=" & MformTypeID & " and RelatedformID=" & MformID & " ) "
                         .Open()
                     End With
                 End Using
