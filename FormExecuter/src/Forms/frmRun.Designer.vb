@@ -263,7 +263,8 @@ Partial Class frmRun
         Return IIf((num >= 0), num, -num)
     End Function
     Public Shadows Function Left(ByVal InStr As String, ByVal len As Integer) As String
-        If len > InStr.Length Or len <= 0 Then
+        If len <= 0 Then Return ""
+        If len > InStr.Length Then
             Return InStr
         End If
         Return InStr.Substring(0, len)
@@ -344,6 +345,7 @@ Partial Class frmRun
             NonformClearShow = False
         Else
             m_FormTypeID = DBVal(m_DataHub.rssqlCommand3.Fields("FormTypeID").ToString)
+            m_DataHub.rssqlCommand3.Close()
             If m_FormTypeID <> -1 Then NonformClearShow = NonformClearShow(m_FormTypeID, CalledValueString) Else NonformClearShow = False
         End If
     End Function
