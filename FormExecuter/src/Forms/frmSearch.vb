@@ -61,11 +61,13 @@ Public Class frmSearch
     End Sub
 
     ''' <summary>
-    ''' Closing only hides the form, so the instance and its report stay alive for the next use.
+    ''' Closing by the user only hides the form, so the instance and its report stay alive for the next use.
     ''' </summary>
     Private Sub frmSearch_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        e.Cancel = True
-        Me.Hide()
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Hide()
+        End If
     End Sub
 
 	
