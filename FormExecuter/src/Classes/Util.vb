@@ -375,8 +375,10 @@ Public Class Util
         Dim tmpExpr As String = Expr
         Do
             Dim tmpI As Integer = MyInStr(Start, tmpExpr, FindStr)
-            If tmpI > 0 AndAlso (Replace(tmpExpr, "'", "") <> "") Then
-                tmpExpr = Left(tmpExpr, tmpI - 1) & RepStr & Right(tmpExpr, Len(tmpExpr) - tmpI - Len(FindStr) + 1)
+            If tmpI > 0 AndAlso tmpI <> InStr(Start, tmpExpr, FindStr) Then
+                Start = tmpI
+            ElseIf tmpI > 0 AndAlso (Replace(tmpExpr, "'", "") <> "") Then
+                tmpExpr = Left(tmpExpr, tmpI - 1) & RepStr & Mid(tmpExpr, tmpI + Len(FindStr))
             Else
                 Return tmpExpr
             End If
@@ -392,7 +394,10 @@ Public Class Util
         tmp = Start
         tmpI = InStr(tmp, String1, String2)
         If tmpI <= 0 Then Return tmpI
-        If (Not IsSeparator(String1, tmpI - 1)) OrElse (Not IsSeparator(String1, tmpI + Len(String2))) Then Return tmpI + 1
+        ' The text is padded with a space at each end, so a match at either end has a separator
+        ' beside it.
+        Dim padded As String = " " & String1 & " "
+        If (Not IsSeparator(padded, tmpI)) OrElse (Not IsSeparator(padded, tmpI + Len(String2) + 1)) Then Return tmpI + 1
         Return tmpI
     End Function
 #End Region
