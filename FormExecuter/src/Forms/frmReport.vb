@@ -120,8 +120,8 @@ Public Class frmReport
     ByVal Seq As Integer) As String
         Dim FileName As String
         FileName = ""
-        ' The buffer is resized below to the full length of FileData.
-        Dim outputBytes() As Byte = New Byte(1999999) {}
+        ' The buffer is sized below to the full length of FileData.
+        Dim outputBytes() As Byte
         Dim cn As System.Data.SqlClient.SqlConnection = Nothing
         cn = New System.Data.SqlClient.SqlConnection(Classes.UserSession.ConnectionString)
         Dim cmd As SqlClient.SqlCommand = New SqlClient.SqlCommand()

@@ -374,7 +374,7 @@ Partial Public Class frmRun
                 .Close()
             End With
         End Using
-        Dim byt(1999999) As Byte
+        Dim byt() As Byte
         Dim sqlCmdShow As New SqlClient.SqlCommand
         Dim sqlConnShow As SqlClient.SqlConnection = Nothing
         sqlConnShow = New SqlClient.SqlConnection(ConnectionString)
