@@ -61,16 +61,16 @@ Namespace Classes
             Return -1
         End Function
 
-        ''' <summary>
-        ''' A ComboBoxItem is compared by its Value; any other item's ToString is parsed as Long.
-        ''' The first equal item is selected. An item
-        ''' that does not parse ends the search, clears the selection and returns False.
-        ''' </summary>
         Private Shared Function ItemDataOf(ByVal item As Object) As Long
             If TypeOf item Is ComboBoxItem Then Return CType(item, ComboBoxItem).Value
             Return Long.Parse(item.ToString)
         End Function
 
+        ''' <summary>
+        ''' A ComboBoxItem is compared by its Value; any other item's ToString is parsed as Long.
+        ''' The first equal item is selected. An item that does not parse ends the search, clears
+        ''' the selection and returns False.
+        ''' </summary>
         Public Shared Function SetComboByItemData( _
                     ByRef aCombo As ComboBox, _
                     ByVal sItemData As Long) As Boolean
