@@ -398,11 +398,10 @@ Namespace Classes
             Dim i As Integer
             Do
                 i = MyInStr(Start, s, FindStr)
-                If i > 0 AndAlso Mid(s, i, Len(FindStr)) = FindStr AndAlso _
-                        IsTokenEdge(s, i - 1) AndAlso IsTokenEdge(s, i + Len(FindStr)) Then
-                    s = Left(s, i - 1) & RepStr & Mid(s, i + Len(FindStr))
-                ElseIf i > 0 Then
+                If i > 0 AndAlso i <> InStr(Start, s, FindStr) Then
                     Start = i
+                ElseIf i > 0 Then
+                    s = Left(s, i - 1) & RepStr & Mid(s, i + Len(FindStr))
                 Else
                     Exit Do
                 End If
