@@ -380,9 +380,9 @@ Namespace Forms
                 Medium.FormTypeID = FormID
                 Medium.FormID = DBVal(PK)
                 Medium.UserID = UserSession.ID
-                Medium.DeletePermission = True
-                Medium.EditPermission = True
-                Medium.NewPermission = True
+                Medium.DeletePermission = CheckUserPermission(FormID, FormActionsEnum.faDelete)
+                Medium.EditPermission = CheckUserPermission(FormID, FormActionsEnum.faEdit)
+                Medium.NewPermission = CheckUserPermission(FormID, FormActionsEnum.faNew)
                 Medium.Run()
             Catch ex As Exception
                 FarsiMessageBox("خطا", ex.Message)
