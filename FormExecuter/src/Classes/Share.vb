@@ -38,8 +38,8 @@ Namespace Classes
                 ByVal serverName As String, _
                 ByVal databaseName As String) As String
             Return "DATA SOURCE=" & serverName & _
-                ";UID=dbuser" & _
-                ";PWD=<DB_PASSWORD>" & _
+                ";UID=" & System.Configuration.ConfigurationManager.AppSettings("DatabaseUser") & _
+                ";PWD=" & System.Configuration.ConfigurationManager.AppSettings("DatabasePassword") & _
                 ";initial catalog=" & databaseName
         End Function
 

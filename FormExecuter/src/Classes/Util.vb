@@ -50,7 +50,8 @@ Public Class Util
     End Class
 
     Public Shared Function GetConnectionString(ByVal serverName As String, ByVal databaseName As String) As String
-        Return "DATA SOURCE=" & serverName & ";UID=appuser;PWD=YOUR_PASSWORD;initial catalog=" & databaseName
+        Return "DATA SOURCE=" & serverName & ";UID=" & System.Configuration.ConfigurationManager.AppSettings("DatabaseUser") & _
+            ";PWD=" & System.Configuration.ConfigurationManager.AppSettings("DatabasePassword") & ";initial catalog=" & databaseName
     End Function
 
     Public Shared Function getComboByItemData(ByVal aCombo As ComboBox) As Long
