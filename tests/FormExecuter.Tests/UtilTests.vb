@@ -280,6 +280,7 @@ Public Class SeparatorTests
     <Fact>
     Public Sub AddSeperator_KeepsFractionAsTyped()
         Assert.Equal("12/345.50", Util.AddSeperator("12345.50"))
+        Assert.Equal("0.5", Util.AddSeperator(".5"))
     End Sub
 
     <Theory>

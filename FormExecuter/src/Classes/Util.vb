@@ -915,6 +915,7 @@ Public Class Util
             tString1 = Mid(tString3, 1, p - 1)
             If InStr(1, tString3, "/") > 0 Then tString1 = Replace(tString1, "/", "")
             tString2 = Mid(tString3, p + 1, Len(tString3) - p)
+            If tString1 = "" Then tString1 = "0"
             tString1 = ValueBy(DBVal(tString1))
             tString3 = Trim(tString1 & "." & tString2)
         Else
