@@ -139,7 +139,7 @@ Partial Public Class frmRun
                 .Open()
                 If .RecordCount > 0 Then
                     While Not .EOF
-                        If Not (UCase(.Fields("name").ToString) <> "ID" AndAlso (UCase(.Fields("name").ToString) = "CHILDID" OrElse InStr(1, UCase(.Fields("name").ToString), "LEVEL") <> 0)) Then ParentIDColumn = .Fields("name").ToString
+                        If UCase(.Fields("name").ToString) <> "ID" AndAlso Not (UCase(.Fields("name").ToString) = "CHILDID" OrElse InStr(1, UCase(.Fields("name").ToString), "LEVEL") <> 0) Then ParentIDColumn = .Fields("name").ToString
                         If UCase(.Fields("name").ToString) = "CHILDID" Then ChildIDColumn = .Fields("name").ToString
                         If InStr(1, UCase(.Fields("name").ToString), "LEVEL") Then LevelColumn = .Fields("name").ToString
                         .MoveNext()
