@@ -263,7 +263,7 @@ Partial Public Class frmRun
             OPTDLL = "comformGenerator.comformExe.ocx"
         End If
 
-        If OPTDLL <> "" AndAlso UCase([Property](CType(bti.Item(cmd_index), DevComponents.DotNetBar.ButtonItem).Tag, "RunFunc")) <> "" AndAlso UCase([Property](CType(bti.Item(cmd_index), DevComponents.DotNetBar.ButtonItem).Tag, "RunFunc")) <> UCase("ClearShow") AndAlso UCase([Property](CType(bti.Item(cmd_index), DevComponents.DotNetBar.ButtonItem).Tag, "RunFunc")) <> UCase("View") Then
+        If OPTDLL <> "" AndAlso UCase([Property](CType(bti.Item(cmd_index), DevComponents.DotNetBar.ButtonItem).Tag, "RunFunc")) <> "" AndAlso (UCase(OPTDLL) = UCase("comformGenerator.comformExe.ocx") OrElse (UCase([Property](CType(bti.Item(cmd_index), DevComponents.DotNetBar.ButtonItem).Tag, "RunFunc")) <> UCase("ClearShow") AndAlso UCase([Property](CType(bti.Item(cmd_index), DevComponents.DotNetBar.ButtonItem).Tag, "RunFunc")) <> UCase("View"))) Then
             If UCase(OPTDLL) = UCase("comformGenerator.comformExe.ocx") AndAlso UCase([Property](CType(bti.Item(cmd_index), DevComponents.DotNetBar.ButtonItem).Tag, "RunFunc")) <> "" Then
                 Select Case LCase([Property](CType(bti.Item(cmd_index), DevComponents.DotNetBar.ButtonItem).Tag, "RunFunc"))
                     Case "clearshow"
