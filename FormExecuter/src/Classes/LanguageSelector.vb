@@ -30,12 +30,12 @@ Public Class LanguageSelector
         Dim ver As Integer
         Dim verstr As String
         verstr = GetVersion().ToString("x")
-        ' The last two hex digits of GetVersion are parsed as decimal, so a value printing as
+        ' The last two hex digits of GetVersion are the major version, so a value printing as
         ' "...0105" gives 5.
-        ver = Integer.Parse(verstr.Substring(verstr.Length - 2, 2))
+        ver = Integer.Parse(verstr.Substring(verstr.Length - 2, 2), System.Globalization.NumberStyles.HexNumber)
         If ver = 4 Then
             LANG_FA_IR = LANG_FA_IR_XP
-        ElseIf ver = 5 Then
+        ElseIf ver >= 5 Then
             LANG_FA_IR = LANG_FA_IR_W2000
         End If
 
@@ -56,15 +56,15 @@ Public Class LanguageSelector
 
         Dim ver As Integer
 
-        ' Repeats the constructor's lookup so Farsi works without an instance. A version other
-        ' than 4 or 5 leaves LANG_FA_IR unchanged.
+        ' Repeats the constructor's lookup so Farsi works without an instance. A version below 4
+        ' leaves LANG_FA_IR unchanged.
         If (LANG_FA_IR = "") Then
             Dim verstr As String
             verstr = GetVersion().ToString("x")
-            ver = Integer.Parse(verstr.Substring(verstr.Length - 2, 2))
+            ver = Integer.Parse(verstr.Substring(verstr.Length - 2, 2), System.Globalization.NumberStyles.HexNumber)
             If (ver = 4) Then
                 LANG_FA_IR = LANG_FA_IR_XP
-            ElseIf (ver = 5) Then
+            ElseIf (ver >= 5) Then
                 LANG_FA_IR = LANG_FA_IR_W2000
             End If
         End If
